@@ -1,0 +1,10 @@
+#!/bin/sh
+# Lays out the stand-ins for Windows, then runs the command given, by default the program: the
+# registry keys that Windows always has (in Mono's registry store), MONO_IOMAP for the "\" paths
+# of managed file calls, and libpathmap.so preloaded for those of libgdiplus.
+out=$(cd "$(dirname "$0")/../src/bin/Debug" && pwd)
+registry="$HOME/.mono/registry/CurrentUser"
+mkdir -p "$registry/control panel/desktop" "$registry/software/microsoft/windows/currentversion/run"
+export MONO_IOMAP=all LD_PRELOAD="$out/libpathmap.so"
+[ $# -gt 0 ] || set -- mono "$out/ZWPMagick.exe"
+exec "$@"
