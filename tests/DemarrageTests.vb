@@ -1,0 +1,46 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class DemarrageTests
+
+    <Fact>
+    Public Sub Les_reglages_enregistres_reviennent_au_chargement()
+        Installer(0, 0)
+        t_change = 17
+        b_Calendar = False
+        Choix_Langue = "it"
+        ImagesFolder = "/photos/vacances\"
+        Emplacement_Photo = 4
+        Sauvegarder_Configuration_Utilisateur()
+        t_change = 5
+        b_Calendar = True
+        Choix_Langue = "en"
+        ImagesFolder = Nothing
+        Emplacement_Photo = 3
+
+        Charger_Configuration_Utilisateur()
+
+        Assert.Equal(17, t_change)
+        Assert.False(b_Calendar)
+        Assert.Equal("it", Choix_Langue)
+        Assert.Equal("/photos/vacances\", ImagesFolder)
+        Assert.Equal(4, Emplacement_Photo)
+    End Sub
+
+    <Fact>
+    Public Sub L_index_des_photos_retrouve_chaque_photo()
+        Installer(0, 0)
+        For i As Integer = 1 To 3
+            Image(ImagesFolder & "photo" & i & ".jpg", 400, 300, Drawing.Color.Gray)
+        Next
+
+        Sauvegarder_Configuration_Images(ImagesFolder, True)
+
+        Assert.Equal(3, nb_images)
+        Dim trouvees As New HashSet(Of String)
+        For i As Integer = 1 To 3
+            trouvees.Add(Path.GetFileName(Rand_images().Replace("\", "/")))
+        Next
+        Assert.Equal({"photo1.jpg", "photo2.jpg", "photo3.jpg"}, trouvees.OrderBy(Function(n) n))
+    End Sub
+
+End Class

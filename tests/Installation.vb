@@ -1,0 +1,54 @@
+Imports System.Drawing
+
+''' <summary>
+''' A new install for one test, laid out by the program's own Repertoire_DEF under a new folder,
+''' with the built program's folder (ImageMagick's stand-ins in App\) as exedir, and the desktop
+''' stand-in recording into desktop.txt there. The tray's timer stays off, so that no change
+''' starts in the middle of a test.
+''' </summary>
+Module Installation
+    Public ReadOnly Property Tray As Form3
+        Get
+            Return Global.ZWPMagick.My.MyProject.Forms.Form3
+        End Get
+    End Property
+
+    Public Function Installer(ByVal photos As Integer, ByVal fonds As Integer) As String
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & "\"
+        Dim programme As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "src", "bin", "Debug")
+        Directory.CreateDirectory(dossier)
+        Tray.Actualiser_Affichage_Temps(False)
+        exedir = Good_DIR(Path.GetFullPath(programme))
+        repfond_TMP = dossier
+        Fich_Config_Utilisateur = dossier & "ZWPM-Config.xml"
+        Fich_Config_Wallpaper = dossier & "ZWPM-Wallpaper.xml"
+        Fich_Config_Wallpaper_index = dossier & "ZWPM-Wallpaper-random.xml"
+        Fich_Config_Images = dossier & "ZWPM-Pictures.xml"
+        Fich_Config_Images_index = dossier & "ZWPM-Pictures-random.xml"
+        Fich_Config_Effets = dossier & "ZWPM-Effets.xml"
+        Environment.SetEnvironmentVariable("ZWPM_DESKTOP", dossier & "desktop.txt")
+        Folder_FichConfINI = dossier
+        Repertoire_DEF(dossier, dossier, True)
+        For i As Integer = 1 To photos
+            Image(ImagesFolder & "photo" & i & ".jpg", 400 + 40 * i, 300, Color.FromArgb(40 * i, 90, 160))
+        Next
+        For i As Integer = 1 To fonds
+            Image(WallpapersFolder & "fond" & i & ".jpg", 640, 400, Color.FromArgb(200, 60 * i, 30))
+        Next
+        If photos > 0 Then Images_DEF(False)
+        Return dossier
+    End Function
+
+    Public Sub Image(ByVal fichier As String, ByVal largeur As Integer, ByVal hauteur As Integer, ByVal couleur As Color)
+        Using dessin As New Bitmap(largeur, hauteur)
+            Graphics.FromImage(dessin).Clear(couleur)
+            dessin.Save(fichier, Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+
+    ' The files that the desktop stand-in was given, in order.
+    Public Function Bureau(ByVal dossier As String) As String()
+        If Not File.Exists(dossier & "desktop.txt") Then Return New String() {}
+        Return File.ReadAllLines(dossier & "desktop.txt")
+    End Function
+End Module
