@@ -482,13 +482,13 @@ Partial Public Class Form2
     Private Sub txt_Scrapbooking_W_TextChanged(sender As Object, e As EventArgs) Handles txt_Scrapbooking_W.TextChanged
         ' This handler always puts back the stored Larg, so any edit reverts at once and the width
         ' can only change through the Scraps entry. Setting the same text again does not re-raise
-        ' TextChanged, so this does not loop.
-        txt_Scrapbooking_W.Text = Scraps(cmbScrap.SelectedIndex).Larg
+        ' TextChanged, so this does not loop; an empty width is set as "", not as Nothing.
+        txt_Scrapbooking_W.Text = If(Scraps(cmbScrap.SelectedIndex).Larg, "")
     End Sub
     Private Sub txt_Scrapbooking_H_TextChanged(sender As Object, e As EventArgs) Handles txt_Scrapbooking_H.TextChanged
         ' As with the width, any edit reverts to the stored Haut, which leaves the height
         ' effectively read-only in this form.
-        txt_Scrapbooking_H.Text = Scraps(cmbScrap.SelectedIndex).Haut
+        txt_Scrapbooking_H.Text = If(Scraps(cmbScrap.SelectedIndex).Haut, "")
     End Sub
 
 #End Region

@@ -239,15 +239,15 @@ Module ImageMagick
     ''' background used elsewhere.
     ''' </summary>
     Public Sub Masque_transparent(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " xc:transparent " & Chr(34) & repfond_TMP & "MASK_transparent.png")
+        image_convert("-size " & W & "x" & H & " xc:transparent " & Chr(34) & repfond_TMP & "MASK_transparent.png" & Chr(34))
     End Sub
 
     Public Sub Masque_Noir(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " xc:black " & Chr(34) & repfond_TMP & "MASK_noir.jpg")
+        image_convert("-size " & W & "x" & H & " xc:black " & Chr(34) & repfond_TMP & "MASK_noir.jpg" & Chr(34))
     End Sub
 
     Public Sub Masque_blanc(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " xc:white " & Chr(34) & repfond_TMP & "MASK_blanc.jpg")
+        image_convert("-size " & W & "x" & H & " xc:white " & Chr(34) & repfond_TMP & "MASK_blanc.jpg" & Chr(34))
     End Sub
 
     Public Sub Noir_et_blanc(ByVal Source_path As String, ByVal Destination_path As String)
@@ -316,7 +316,7 @@ Module ImageMagick
     End Sub
 
     Public Sub Polaroid_image(ByVal Source_path As String, ByVal Destination_path As String, ByVal Fichier_source As String)
-        image_convert("-caption " & Chr(34) & Fichier_source & Chr(34) & " " & Chr(34) & Source_path & Chr(34) & " -quality 100 -gravity center -background xc:transparent +polaroid " & Chr(34) & Destination_path)
+        image_convert("-caption " & Chr(34) & Fichier_source & Chr(34) & " " & Chr(34) & Source_path & Chr(34) & " -quality 100 -gravity center -background xc:transparent +polaroid " & Chr(34) & Destination_path & Chr(34))
     End Sub
 
     Public Sub Vignette_image(ByVal Source_path As String, ByVal Destination_path As String)
@@ -623,7 +623,7 @@ Module ImageMagick
         ' For example, 800x600 with C = 40 fits into 760x560 and is padded back to 800x600,
         ' leaving 20 px per side. -resize keeps the aspect ratio, so one side may get a wider
         ' band.
-        image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W & "x" & H & " -gravity center -extent " & str(0) & "x" & str(1) & " " & Chr(34) & Source_path)
+        image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W & "x" & H & " -gravity center -extent " & str(0) & "x" & str(1) & " " & Chr(34) & Source_path & Chr(34))
 
         If b_NB Then
             Call Noir_et_blanc(Source_path, Source_path)
@@ -871,13 +871,13 @@ Module ImageMagick
 
     Private Sub Theme_Ajouter_Cadre(ByVal Image As String, ByVal Source_path As String, ByVal Destination_path As String)
         If System.IO.File.Exists(Image) Then
-            image_composite("-gravity center " & Chr(34) & Image & Chr(34) & " " & Chr(34) & Source_path & Chr(34) & " " & Chr(34) & Destination_path)
+            image_composite("-gravity center " & Chr(34) & Image & Chr(34) & " " & Chr(34) & Source_path & Chr(34) & " " & Chr(34) & Destination_path & Chr(34))
         End If
     End Sub
 
     Private Sub Theme_Ajouter_Image(ByVal fichier_image As String, ByVal Source_path As String, ByVal Destination_path As String, ByVal b_resize As Boolean, ByVal W As Integer, ByVal H As Integer)
         If System.IO.File.Exists(fichier_image) Then
-            image_composite("-geometry +" & W & "+" & H & " " & Chr(34) & fichier_image & Chr(34) & " " & Chr(34) & Source_path & Chr(34) & " " & Chr(34) & Destination_path)
+            image_composite("-geometry +" & W & "+" & H & " " & Chr(34) & fichier_image & Chr(34) & " " & Chr(34) & Source_path & Chr(34) & " " & Chr(34) & Destination_path & Chr(34))
         End If
     End Sub
 
@@ -1124,7 +1124,7 @@ Module ImageMagick
             End If
 
             'création de l'image finale
-            image_composite("-geometry " & pos_X & pos_Y & " " & Chr(34) & Source_path & Chr(34) & " " & Chr(34) & Fond_img & Chr(34) & " " & Chr(34) & Destination_path)
+            image_composite("-geometry " & pos_X & pos_Y & " " & Chr(34) & Source_path & Chr(34) & " " & Chr(34) & Fond_img & Chr(34) & " " & Chr(34) & Destination_path & Chr(34))
 
         End If
 
@@ -1275,7 +1275,7 @@ Module ImageMagick
                         H_s_resize = W_s_resize * CInt(L_datas(1)) / CInt(L_datas(0))
                     End If
 
-                    image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W_s_resize & "x" & H_s_resize & " -gravity center -extent " & size_final_W & "x" & size_final_H & " " & Chr(34) & Photo_img)
+                    image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W_s_resize & "x" & H_s_resize & " -gravity center -extent " & size_final_W & "x" & size_final_H & " " & Chr(34) & Photo_img & Chr(34))
 
                     If b_NB_scrap Then
                         Call Noir_et_blanc(Photo_img, Photo_img)
@@ -1307,11 +1307,11 @@ Module ImageMagick
                     End If
 
                     'insertion de la photo dans le scrap
-                    image_composite("-geometry " & pos_XX & pos_YY & " " & Chr(34) & Photo_img & Chr(34) & " " & Chr(34) & repfond_TMP & "MASK_noir.jpg" & Chr(34) & " " & Chr(34) & Destination_path)
+                    image_composite("-geometry " & pos_XX & pos_YY & " " & Chr(34) & Photo_img & Chr(34) & " " & Chr(34) & repfond_TMP & "MASK_noir.jpg" & Chr(34) & " " & Chr(34) & Destination_path & Chr(34))
 
                     ' The template goes on top, so only its transparent areas show the photo
                     ' placed on the black mask beneath.
-                    image_composite(Chr(34) & Fond_img & Chr(34) & " -gravity center " & Chr(34) & Destination_path & Chr(34) & " -gravity center " & Chr(34) & Scrap_img)
+                    image_composite(Chr(34) & Fond_img & Chr(34) & " -gravity center " & Chr(34) & Destination_path & Chr(34) & " -gravity center " & Chr(34) & Scrap_img & Chr(34))
 
                     size_img = Size_Image(Fond_img)
 
@@ -1461,7 +1461,7 @@ Module ImageMagick
 
                     Call Masque_Noir(desktopW, desktopH)
 
-                    image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W_s_resize & "x" & H_s_resize & " -gravity center " & Chr(34) & Photo_img)
+                    image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W_s_resize & "x" & H_s_resize & " -gravity center " & Chr(34) & Photo_img & Chr(34))
 
 
                     If b_NB_filtre Then
@@ -1470,8 +1470,8 @@ Module ImageMagick
 
                     ' The photo is centred on the black desktop-sized mask. The overlay is then
                     ' composited over that result in place.
-                    image_composite(Chr(34) & Photo_img & Chr(34) & " " & Chr(34) & repfond_TMP & "MASK_noir.jpg" & Chr(34) & " -gravity center " & Chr(34) & Destination_path)
-                    image_composite(Chr(34) & Fond_img & Chr(34) & " -gravity center " & Chr(34) & Destination_path & Chr(34) & " " & Chr(34) & Destination_path)
+                    image_composite(Chr(34) & Photo_img & Chr(34) & " " & Chr(34) & repfond_TMP & "MASK_noir.jpg" & Chr(34) & " -gravity center " & Chr(34) & Destination_path & Chr(34))
+                    image_composite(Chr(34) & Fond_img & Chr(34) & " -gravity center " & Chr(34) & Destination_path & Chr(34) & " " & Chr(34) & Destination_path & Chr(34))
 
                 End With
             End If
@@ -1515,7 +1515,7 @@ Module ImageMagick
                         System.Windows.Forms.Application.DoEvents()
                     End If
 
-                    image_composite(Chr(34) & Fond_Calendar2 & Chr(34) & " -gravity center " & Chr(34) & fich_fond_ecran & Chr(34) & " " & Chr(34) & fich_fond_ecran)
+                    image_composite(Chr(34) & Fond_Calendar2 & Chr(34) & " -gravity center " & Chr(34) & fich_fond_ecran & Chr(34) & " " & Chr(34) & fich_fond_ecran & Chr(34))
                     System.Windows.Forms.Application.DoEvents()
 
 

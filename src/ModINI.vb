@@ -10,7 +10,7 @@ Module ModINI
 
     ''' <summary>
     ''' A missing key or file gives an empty string, because the default passed to the API is
-    ''' Nothing.
+    ''' empty.
     ''' </summary>
     Public Function lireINI(ByVal fichier As String, ByVal Entete As String, ByVal Variable As String) As String
 
@@ -22,7 +22,7 @@ Module ModINI
         Try
             ' The buffer holds 32768 characters; a longer value comes back cut to fit.
             Dim strRet As New StringBuilder(32768)
-            resultat = GetPrivateProfileString(Entete, Variable, strDefault, strRet, 32768, fichier)
+            resultat = GetPrivateProfileString(Entete, Variable, "", strRet, 32768, fichier)
             lireINI = strRet.ToString
 
         Catch
@@ -42,7 +42,7 @@ Module ModINI
 
         Try
             Dim strRet As New StringBuilder(32768)
-            resultat = GetPrivateProfileString(Entete, Variable, strDefault, strRet, 32768, fichier)
+            resultat = GetPrivateProfileString(Entete, Variable, "", strRet, 32768, fichier)
 
             ' In VB, a string compared with Nothing equals the empty string, so a key that exists
             ' with an empty value counts as missing too and gets the default.

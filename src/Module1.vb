@@ -2031,10 +2031,9 @@ Module Module1
         Try
             ' "" equals Nothing in VB, so an empty path is skipped too.
             If ipath <> Nothing Then
-                ' Works only when the first three characters name an existing root, e.g.
-                ' "D:\Photos\" checks "D:\". No folder is created on an absent drive, or for UNC
-                ' and relative paths.
-                Dim Lect As String = Mid(ipath, 1, 3)
+                ' Works only when the path's root exists, e.g. "D:\Photos\" checks "D:\". No
+                ' folder is created on an absent drive, or for relative paths.
+                Dim Lect As String = IO.Path.GetPathRoot(ipath)
                 If System.IO.Directory.Exists(Lect) Then
                     If System.IO.Directory.Exists(ipath) Then
                     Else
