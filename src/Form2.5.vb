@@ -570,9 +570,9 @@ Partial Public Class Form2
     End Sub
 
     Private Sub chk_Filter_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Filter_All.Click
-        b_Scrap_filtre = chk_Filter_All.Checked
-        chk_filter_1.Enabled = b_Scrap_filtre
-        chk_filter_2.Enabled = b_Scrap_filtre
+        b_Filtre = chk_Filter_All.Checked
+        chk_filter_1.Enabled = b_Filtre
+        chk_filter_2.Enabled = b_Filtre
         ChargerScrap_filtres()
         MAJ_cmb_Filtre()
         ' Same reset to the first entry as for frames.

@@ -2305,10 +2305,10 @@ Module Module1
             ChargerScrap_filtres()
             ' si NB_Frames = 0 pas de cadres
             If NB_Scrap_filtres <= 0 Then
-                b_Scrap_filtre = False
+                b_Filtre = False
             End If
             If (NB_Scrap_filtres = 0) Then
-                b_Scrap_filtre = False
+                b_Filtre = False
             End If
             If b_progression = True Then
                 Form4.ProgressBar1.Value = 70
@@ -3466,7 +3466,7 @@ Module Module1
                             Frames(NB_Frames).enable = ModINI.lireINI(tmp_ini, "Frame", "E")
                             Frames(NB_Frames).Repertorie = IO.Path.GetDirectoryName(tmp_fichier) & "\"
                             Frames(NB_Frames).Fichier = IO.Path.GetFileName(tmp_fichier)
-                            If Frames(NB_Frames).Nom = "" Then
+                            If ModINI.lireINI(tmp_ini, "Frame", "N") = "" Then
                                 Frames(NB_Frames).Nom = IO.Path.GetFileNameWithoutExtension(tmp_fichier)
                                 Frames(NB_Frames).Nom_cmb = t & IO.Path.GetFileNameWithoutExtension(tmp_fichier)
                             Else

@@ -9,7 +9,7 @@ Public Class DemarrageTests
         b_Calendar = False
         Choix_Langue = "it"
         ImagesFolder = "/photos/vacances\"
-        Emplacement_Photo = 4
+        Emplacement_Photo = 1
         Sauvegarder_Configuration_Utilisateur()
         t_change = 5
         b_Calendar = True
@@ -23,7 +23,7 @@ Public Class DemarrageTests
         Assert.False(b_Calendar)
         Assert.Equal("it", Choix_Langue)
         Assert.Equal("/photos/vacances\", ImagesFolder)
-        Assert.Equal(4, Emplacement_Photo)
+        Assert.Equal(1, Emplacement_Photo)
     End Sub
 
     <Fact>

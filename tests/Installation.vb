@@ -3,8 +3,8 @@ Imports System.Drawing
 ''' <summary>
 ''' A new install for one test, laid out by the program's own Repertoire_DEF under a new folder,
 ''' with the built program's folder (ImageMagick's stand-ins in App\) as exedir, and the desktop
-''' stand-in recording into desktop.txt there. The tray's timer stays off, so that no change
-''' starts in the middle of a test.
+''' stand-in recording into desktop.txt there. The texts are English, and the tray's timer stays
+''' off, so that no change starts in the middle of a test.
 ''' </summary>
 Module Installation
     Public ReadOnly Property Tray As Form3
@@ -27,6 +27,7 @@ Module Installation
         Fich_Config_Images_index = dossier & "ZWPM-Pictures-random.xml"
         Fich_Config_Effets = dossier & "ZWPM-Effets.xml"
         Environment.SetEnvironmentVariable("ZWPM_DESKTOP", dossier & "desktop.txt")
+        Tray.Change_langue("en")
         Folder_FichConfINI = dossier
         Repertoire_DEF(dossier, dossier, True)
         For i As Integer = 1 To photos
@@ -44,6 +45,11 @@ Module Installation
             Graphics.FromImage(dessin).Clear(couleur)
             dessin.Save(fichier, Imaging.ImageFormat.Jpeg)
         End Using
+    End Sub
+
+    ' Raises a control's Click as a click of the user does.
+    Public Sub Cliquer(ByVal controle As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(controle, {EventArgs.Empty})
     End Sub
 
     ' The files that the desktop stand-in was given, in order.
