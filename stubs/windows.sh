@@ -2,10 +2,12 @@
 # Lays out the stand-ins for Windows, then runs the command given, by default the program: the
 # registry keys that Windows always has (in Mono's registry store), MONO_IOMAP for the "\" paths
 # of managed file calls, libpathmap.so preloaded for those of libgdiplus, and the native
-# stand-ins found from any folder (the tests load the program from theirs).
+# stand-ins found from any folder (the tests load the program from theirs), "kernel32.dll" too,
+# which Mono's own configuration otherwise sends to the runtime.
 out=$(cd "$(dirname "$0")/../src/bin/Debug" && pwd)
 registry="$HOME/.mono/registry/CurrentUser"
 mkdir -p "$registry/control panel/desktop" "$registry/software/microsoft/windows/currentversion/run"
+printf '<configuration>\n\t<dllmap dll="i:kernel32.dll" target="libkernel32.so"/>\n</configuration>\n' > "$HOME/.mono/config"
 export MONO_IOMAP=all LD_PRELOAD="$out/libpathmap.so" LD_LIBRARY_PATH="$out${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 [ $# -gt 0 ] || set -- mono "$out/ZWPMagick.exe"
 exec "$@"
