@@ -15,7 +15,7 @@ Module Installation
 
     Public Function Installer(ByVal photos As Integer, ByVal fonds As Integer) As String
         Dim dossier As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & "\"
-        Dim programme As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "src", "bin", "Debug")
+        Dim programme As String = Path.Combine(Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location), "..", "..", "..", "src", "bin", "Debug")
         Directory.CreateDirectory(dossier)
         Tray.Actualiser_Affichage_Temps(False)
         exedir = Good_DIR(Path.GetFullPath(programme))
@@ -47,9 +47,23 @@ Module Installation
         End Using
     End Sub
 
-    ' Raises a control's Click as a click of the user does.
-    Public Sub Cliquer(ByVal controle As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(controle, {EventArgs.Empty})
+    ' A theme in the default theme folder: its .ini, background, frame, one picture and preview.
+    Public Function Theme() As String
+        Dim dossier As String = ThemesFolder & "Noel\"
+        Directory.CreateDirectory(dossier)
+        File.WriteAllText(dossier & "noel.ini", "[Theme]" & vbLf & "E=True" & vbLf & "N=Noel" & vbLf & "C=10" & vbLf & "R=" & vbLf &
+            "Img1_X=0" & vbLf & "Img1_Y=0" & vbLf & "Img2_X=0" & vbLf & "Img2_Y=0" & vbLf & "Img3_X=0" & vbLf & "Img3_Y=0" & vbLf &
+            "P1=0" & vbLf & "P2=0" & vbLf & "P3=0" & vbLf)
+        Image(dossier & "Fond.jpg", 640, 400, Color.Navy)
+        Image(dossier & "Cadre.png", 400, 300, Color.White)
+        Image(dossier & "Img1.png", 60, 60, Color.Red)
+        Image(dossier & "screen.jpg", 100, 80, Color.Gray)
+        Return dossier
+    End Function
+
+    ' Raises an event of a control or a timer (Click, Tick) as Windows Forms does.
+    Public Sub Lever(ByVal objet As Object, ByVal evenement As String)
+        objet.GetType().GetMethod("On" & evenement, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(objet, {EventArgs.Empty})
     End Sub
 
     ' The files that the desktop stand-in was given, in order.

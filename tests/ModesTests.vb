@@ -12,6 +12,42 @@ Public Class ModesTests
         Assert.NotEqual(fonds(0), fonds(1))
     End Sub
 
+    <Theory>
+    <InlineData(1)>
+    <InlineData(3)>
+    <InlineData(4)>
+    <InlineData(5)>
+    <InlineData(6)>
+    Public Sub Chaque_mode_compose_le_fond(ByVal mode As Integer)
+        Dim dossier As String = Installer(1, 1)
+        Image(FramesFolder & "cadre1.png", 200, 150, Drawing.Color.Gold)
+        Theme()
+        Image(ScrapFolder & "page1.png", 800, 500, Drawing.Color.Pink)
+        Image(ScrapFolder_filtre & "filtre1.png", 400, 250, Drawing.Color.Silver)
+        Images_DEF(False)
+        b_change_fond_ecran_update = True
+
+        Assert.True(SetWallpaper(ImagesFolder & "photo1.jpg", mode))
+
+        Assert.True(File.Exists(dossier & "WallPaper.jpg"))
+    End Sub
+
+    <Fact>
+    Public Sub Le_calendrier_du_mois_couvre_le_fond()
+        Dim dossier As String = Installer(1, 1)
+        Directory.CreateDirectory(Folder_Calendrier & "en")
+        Image(Folder_Calendrier & "en\" & Format(Date.Today, "yyyy_MM") & ".png", 320, 200, Drawing.Color.Red)
+        b_Calendar = True
+        b_change_fond_ecran_update = True
+
+        SetWallpaper(ImagesFolder & "photo1.jpg", 1)
+
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
+            Assert.True(centre.R > 200 And centre.G < 60, centre.ToString)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Cocher_les_filtres_active_leur_bouton()
         Installer(1, 0)
@@ -21,7 +57,7 @@ Public Class ModesTests
         Dim reglages As New Form2
         reglages.Show()
 
-        Cliquer(reglages.chk_Filter_All)
+        Lever(reglages.chk_Filter_All, "Click")
 
         Assert.True(reglages.btn_ZAP_Filter.Enabled)
         reglages.Close()
@@ -36,7 +72,7 @@ Public Class ModesTests
         reglages.Show()
         reglages.cmbCadre.SelectedIndex = 1
         reglages.txt_frame_name.Text = "Doré"
-        Cliquer(reglages.chk_frame_enable)
+        Lever(reglages.chk_frame_enable, "Click")
         reglages.Close()
 
         Chargerframes()

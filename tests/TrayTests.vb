@@ -1,0 +1,97 @@
+Public Class TrayTests
+
+    <Fact>
+    Public Sub Le_premier_demarrage_pose_le_fond_par_defaut_puis_un_fond_compose()
+        Dim dossier As String = Installer(3, 1)
+
+        Tray.INITIALISATION_ZAPWALLPAPER()
+
+        Assert.Equal(2, Bureau(dossier).Length)
+        Assert.True(File.Exists(dossier & "WallPaper.jpg"))
+        Assert.True(Tray.ntInc.Visible)
+        ' Hiding the icon closes its balloon while the display is there: Mono would close it when the
+        ' icon is finalized, after the display has gone, and crash the run.
+        Tray.ntInc.Visible = False
+    End Sub
+
+    <Fact>
+    Public Sub Le_minuteur_change_le_fond_d_un_coup_a_l_echeance()
+        Dim dossier As String = Installer(3, 1)
+        b_AutoChangement = True
+        b_OneShot = True
+        t_change = 1
+        Tray.Actualiser_Affichage_Temps(False)
+
+        For i As Integer = 1 To 61
+            Lever(Tray.tmTime, "Tick")
+        Next
+
+        Assert.Single(Bureau(dossier))
+        Assert.Equal(Lang_Form3(22) & " ~1 min", Tray.ntInc.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Le_minuteur_pas_a_pas_pose_le_fond_quand_les_etapes_sont_faites()
+        Dim dossier As String = Installer(3, 1)
+        Tray.ChangeNOW.PerformClick()
+        b_AutoChangement = True
+        b_OneShot = False
+        t_change = 1
+        Tray.Actualiser_Affichage_Temps(False)
+        Dim etapes As Boolean = False
+
+        For i As Integer = 1 To 2000
+            Lever(Tray.tmTime, "Tick")
+            etapes = etapes Or Tray.ntInc.Text.StartsWith("ZapWallPaper Magick (")
+            If Bureau(dossier).Length = 2 Then Exit For
+        Next
+
+        Assert.True(etapes)
+        Assert.Equal(2, Bureau(dossier).Length)
+    End Sub
+
+    <Fact>
+    Public Sub Les_archives_reviennent_sur_le_bureau()
+        Dim dossier As String = Installer(3, 1)
+        b_save = True
+        For i As Integer = 1 To 3
+            Tray.ChangeNOW.PerformClick()
+        Next
+        Dim actuel As Byte() = File.ReadAllBytes(dossier & "WallPaper.bmp")
+
+        Tray.Fond_PREV.PerformClick()
+
+        Assert.Equal(4, Bureau(dossier).Length)
+        Assert.NotEqual(actuel, File.ReadAllBytes(dossier & "WallPaper.bmp"))
+        Lever(Tray.Diaporama, "Click")
+        Assert.True(Tray.tmDiaporama.Enabled)
+        Lever(Tray.tmDiaporama, "Tick")
+        Assert.Equal(5, Bureau(dossier).Length)
+        Lever(Tray.Diaporama, "Click")
+        Assert.False(Tray.tmDiaporama.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub La_photo_en_plein_ecran_couvre_l_ecran()
+        Dim dossier As String = Installer(1, 1)
+        Tray.ChangeNOW.PerformClick()
+
+        Tray.PhotoEnPleinÉcranToolStripMenuItem.PerformClick()
+
+        Assert.Equal(2, Bureau(dossier).Length)
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Assert.Equal(Screen.PrimaryScreen.Bounds.Width, fond.Width)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Recharger_la_base_compte_les_nouvelles_photos()
+        Installer(2, 1)
+        Image(ImagesFolder & "photo3.jpg", 500, 300, Drawing.Color.Olive)
+
+        Tray.MAJ_Database.PerformClick()
+
+        Assert.Equal(3, nb_images)
+    End Sub
+
+End Class
