@@ -24,7 +24,6 @@ Partial Class About
         '
         'btn_OK
         '
-        Me.btn_OK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btn_OK.Location = New System.Drawing.Point(297, 126)
         Me.btn_OK.Name = "btn_OK"
         Me.btn_OK.Size = New System.Drawing.Size(75, 23)
