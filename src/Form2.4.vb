@@ -69,9 +69,6 @@ Partial Public Class Form2
             ' must end with one.
             s_Frames_Ini = Frames(index).Repertorie & Path.GetFileNameWithoutExtension(Frames(index).Fichier) & ".ini"
             Enregistrer_Paramètres_Frame(s_Frames_Ini, index)
-            ' Sorting comes after Enregistrer_Paramètres_Frame because the save goes through
-            ' index, and after the sort index can point to another frame.
-            Trier_FRAME(Frames, NB_Frames)
             Afficher_message(Lang_Form2(38) & " (" & txt_frame_name.Text & ") : " & Lang_Message(9))
         Catch ex As Exception
             Afficher_message(Lang_Form2(38) & " (" & txt_frame_name.Text & ") : " & Lang_Message(10))
@@ -106,9 +103,6 @@ Partial Public Class Form2
 
             s_Themes_Ini = Themes(index).Repertoire & Path.GetFileNameWithoutExtension(Themes(index).Fichier) & ".ini"
             Enregistrer_Paramètres_Theme(s_Themes_Ini, index)
-            ' Sorting comes after the save, which still uses index. After it, callers must look
-            ' the theme up again by name.
-            Trier_THEME(Themes, NB_Themes)
             Afficher_message(Lang_Form2(39) & " (" & txt_theme_name.Text & ") :" & Lang_Message(9))
         Catch ex As Exception
             Afficher_message(Lang_Form2(39) & " (" & txt_theme_name.Text & ") :" & Lang_Message(10))
@@ -135,9 +129,6 @@ Partial Public Class Form2
 
             s_Scrap_Ini = Scraps(index).Repertoire & Path.GetFileNameWithoutExtension(Scraps(index).Fichier) & ".ini"
             Enregistrer_Paramètres_Scrap(s_Scrap_Ini, index)
-            ' Sorting comes after the save, which uses index. After it, callers must look the
-            ' entry up again by name.
-            Trier_SCRAPBOOKING(Scraps, NB_Scrap)
             Afficher_message(Lang_Form2(40) & " (" & txt_Scrapbooking_Name.Text & ") : " & Lang_Message(9))
         Catch ex As Exception
             Afficher_message(Lang_Form2(40) & " (" & txt_Scrapbooking_Name.Text & ") : " & Lang_Message(10))
@@ -159,9 +150,6 @@ Partial Public Class Form2
 
             s_Scrap_Ini = Scraps_filtres(index).Repertoire & Path.GetFileNameWithoutExtension(Scraps_filtres(index).Fichier) & ".ini"
             Enregistrer_Paramètres_Filtre(s_Scrap_Ini, index)
-            ' The filter list is sorted with the same routine as the scrapbook layouts, and after
-            ' the save, which still goes through index.
-            Trier_SCRAPBOOKING(Scraps_filtres, NB_Scrap_filtres)
 
             Afficher_message(Lang_Form2(40) & " (" & txt_Filter_Name.Text & ") : " & Lang_Message(9))
         Catch ex As Exception
@@ -537,9 +525,8 @@ Partial Public Class Form2
                 Dim s As String
                 Dim i As Integer
 
-                ' Keep the name before saving, because MAJ_Frame_INI sorts Frames and
-                ' Chargerframes reloads it, so index_Cadre no longer points to the same frame
-                ' afterwards.
+                ' Keep the name before saving, because Chargerframes reloads and sorts Frames,
+                ' so index_Cadre no longer points to the same frame afterwards.
                 s = txt_frame_name.Text
 
                 'enregistrer le nouveau classement dans le fichier INI
@@ -604,8 +591,8 @@ Partial Public Class Form2
                 Dim s As String
                 Dim i As Integer
 
-                ' Keep the name before saving, because the sort and ChargerThemes reorder Themes
-                ' and invalidate index_Theme.
+                ' Keep the name before saving, because ChargerThemes reorders Themes and
+                ' invalidates index_Theme.
                 s = txt_theme_name.Text
 
                 'enregistrer le nouveau classement dans le fichier INI

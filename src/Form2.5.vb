@@ -207,6 +207,13 @@ Partial Public Class Form2
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
+    Private Sub chk_Filtre_enable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Filter_enable.Click, chk_Mode_Filtre.Click
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+        index_Scrap_filtre = cmbFilter.SelectedIndex
+        MAJ_Fichier_Filtre(index_Scrap_filtre)
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+    End Sub
+
     Private Sub chkNoirBlanc_wallpaper_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkNoirBlanc_wallpaper.CheckedChanged
 
     End Sub

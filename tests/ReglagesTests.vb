@@ -100,6 +100,46 @@ Public Class ReglagesTests
     End Sub
 
     <Fact>
+    Public Sub Apres_un_enregistrement_la_liste_des_cadres_designe_les_memes_cadres()
+        Installer(1, 0)
+        Image(FramesFolder & "zebre.png", 200, 150, Drawing.Color.Gold)
+        Directory.CreateDirectory(FramesFolder & "sous")
+        Image(FramesFolder & "sous\ane.png", 200, 150, Drawing.Color.Gray)
+        b_Frame_rnd = True
+        Chargerframes()
+        Dim fenetre As Form2 = Reglages(3)
+        fenetre.cmbCadre.SelectedIndex = 1
+        fenetre.txt_frame_name.Text = "Or"
+        fenetre.txt_frame_frame.Text = "40"
+
+        Lever(fenetre.chk_frame_enable, "Click")
+        Lever(fenetre.chk_frame_enable, "Click")
+        fenetre.Close()
+        b_Frame_rnd = False
+
+        Assert.Equal("Or", ModINI.lireINI(FramesFolder & "zebre.ini", "Frame", "N"))
+        Assert.Equal("40", ModINI.lireINI(FramesFolder & "zebre.ini", "Frame", "C"))
+        Assert.Equal("ane", ModINI.lireINI(FramesFolder & "sous\ane.ini", "Frame", "N"))
+        Assert.Equal("0", ModINI.lireINI(FramesFolder & "sous\ane.ini", "Frame", "C"))
+    End Sub
+
+    <Fact>
+    Public Sub Les_cases_d_un_filtre_sont_enregistrees_dans_son_ini()
+        Installer(1, 1)
+        Image(ScrapFolder_filtre & "filtre1.png", 400, 250, Drawing.Color.Silver)
+        ChargerScrap_filtres()
+        Dim fenetre As Form2 = Reglages(6)
+        fenetre.cmbFilter.SelectedIndex = 1
+
+        Lever(fenetre.chk_Filter_enable, "Click")
+        Lever(fenetre.chk_Mode_Filtre, "Click")
+        fenetre.Close()
+
+        Assert.Equal("False", ModINI.lireINI(ScrapFolder_filtre & "filtre1.ini", "Scrap", "E"))
+        Assert.Equal("False", ModINI.lireINI(ScrapFolder_filtre & "filtre1.ini", "Scrap", "F"))
+    End Sub
+
+    <Fact>
     Public Sub Un_filtre_renomme_est_enregistre_et_applique()
         Dim dossier As String = Installer(1, 1)
         Image(ScrapFolder_filtre & "filtre1.png", 400, 250, Drawing.Color.Silver)
