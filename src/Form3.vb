@@ -90,6 +90,7 @@ Public Class Form3
                 ' wallpaper is built. Otherwise the previous wallpaper file is put back unchanged.
                 If month <> Date.Today.Month Then
                     Reset_calendar = True
+                    OLD_Month = Date.Today.Month
                     change_now()
                 Else
                     SetWallpaper_archive(repfond_TMP & "WallPaper_old.jpg")

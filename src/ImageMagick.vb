@@ -1113,13 +1113,13 @@ Module ImageMagick
             End Select
 
             'on vérifie que la photo ne sort pas de l'image de Fond
-            If CInt(pos_X) + W > desktopW Then
-                ' If the right or bottom edge passes the desktop size, that axis is recentred on
-                ' the desktop, ignoring the excess offset.
+            If CInt(Mid(pos_X, 2)) < 0 Or CInt(Mid(pos_X, 2)) + W > desktopW Then
+                ' If the photo leaves the desktop on either side, that axis is recentred on the
+                ' desktop, ignoring the excess offset.
                 pos_X = "+" & Int(desktopW / 2 - W / 2)
             End If
 
-            If CInt(pos_Y) + H > desktopH Then
+            If CInt(Mid(pos_Y, 2)) < 0 Or CInt(Mid(pos_Y, 2)) + H > desktopH Then
                 pos_Y = "+" & Int(desktopH / 2 - H / 2)
             End If
 

@@ -999,11 +999,6 @@ Module Module1
                 ' tried. The loop also ends as soon as s_image_index reaches nb_images - 1, even
                 ' if every try failed.
                 While SetWallpaper(Rand_images(), choix) = False And s_image_index < nb_images - 1 And cpt < 10
-                    If s_image_index < nb_images - 1 Then
-                        s_image_index = s_image_index + 1
-                    Else
-                        s_image_index = 0
-                    End If
                     cpt = cpt + 1
                 End While
             Else
@@ -3974,7 +3969,7 @@ Module Module1
             Next
             taille = nb
             For i = 1 To nb
-                elem = rand.Next(1, taille)
+                elem = rand.Next(1, taille + 1)
                 Ancien_Element = Element(elem)
                 t_wallpaper_rnd(i) = Ancien_Element
                 For j = elem To taille - 1
@@ -4007,7 +4002,7 @@ Module Module1
             Next
             taille = nb
             For i = 1 To nb
-                elem = rand.Next(1, taille)
+                elem = rand.Next(1, taille + 1)
                 Ancien_Element = Element(elem)
                 t_image_rnd(i) = Ancien_Element
                 For j = elem To taille - 1
@@ -4042,7 +4037,7 @@ Module Module1
             Next
             taille = NB_Frames
             For i = 1 To NB_Frames
-                elem = rand.Next(1, taille)
+                elem = rand.Next(1, taille + 1)
                 Ancien_Element = Element(elem)
                 Element_Rnd(i) = Ancien_Element
                 For j = elem To taille - 1
@@ -4080,7 +4075,7 @@ Module Module1
             Next
             taille = NB_Themes
             For i = 1 To NB_Themes
-                elem = rand.Next(1, taille)
+                elem = rand.Next(1, taille + 1)
                 Ancien_Element = Element(elem)
                 Element_Rnd(i) = Ancien_Element
                 For j = elem To taille - 1
@@ -4118,7 +4113,7 @@ Module Module1
             Next
             taille = NB_Scrap
             For i = 1 To NB_Scrap
-                elem = rand.Next(1, taille)
+                elem = rand.Next(1, taille + 1)
                 Ancien_Element = Element(elem)
                 Element_Rnd(i) = Ancien_Element
                 For j = elem To taille - 1
@@ -4156,7 +4151,7 @@ Module Module1
             Next
             taille = NB_Scrap_filtres
             For i = 1 To NB_Scrap_filtres
-                elem = rand.Next(1, taille)
+                elem = rand.Next(1, taille + 1)
                 Ancien_Element = Element(elem)
                 Element_Rnd(i) = Ancien_Element
                 For j = elem To taille - 1

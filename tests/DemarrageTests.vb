@@ -43,4 +43,34 @@ Public Class DemarrageTests
         Assert.Equal({"photo1.jpg", "photo2.jpg", "photo3.jpg"}, trouvees.OrderBy(Function(n) n))
     End Sub
 
+    <Fact>
+    Public Sub L_ordre_au_hasard_peut_commencer_par_la_derniere_photo()
+        Installer(2, 0)
+        Dim premieres As New HashSet(Of Integer)
+        For i As Integer = 1 To 30
+            Sauvegarder_Configuration_Images(ImagesFolder, False)
+            premieres.Add(t_image_rnd(1))
+        Next
+
+        Assert.Equal(2, premieres.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Un_nouveau_mois_au_demarrage_est_retenu()
+        Installer(1, 1)
+        Fich_Config_Utilisateur = Good_DIR(FileIO.SpecialDirectories.CurrentUserApplicationData) & "ZWPM-Config.xml"
+        OLD_Month = Date.Today.AddMonths(-1).Month
+        b_Change_at_start = False
+        b_Calendar = False
+        Sauvegarder_Configuration_Utilisateur()
+
+        Lever(Tray, "Load")
+        Tray.Actualiser_Affichage_Temps(False)
+        Tray.ntInc.Visible = False
+        b_Calendar = True
+        Directory.Delete(Folder_CurrentUser, True)
+
+        Assert.Equal(Date.Today.Month, OLD_Month)
+    End Sub
+
 End Class

@@ -33,6 +33,25 @@ Public Class ModesTests
     End Sub
 
     <Fact>
+    Public Sub Une_photo_trop_haute_pour_sa_place_en_bas_est_recentree()
+        Dim dossier As String = Installer(1, 0)
+        ResolutionMAX_Photo = "80"
+        index_Effet = 4
+        Emplacement_Photo = 4
+        b_change_fond_ecran_update = True
+
+        SetWallpaper(ImagesFolder & "photo1.jpg", 2)
+        ResolutionMAX_Photo = "Auto"
+        index_Effet = 0
+        Emplacement_Photo = 3
+
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Dim milieu As Drawing.Color = fond.GetPixel(Screen_X_Pos + 50, fond.Height \ 2)
+            Assert.True(milieu.B > 120 And milieu.R < 80, milieu.ToString)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Le_calendrier_du_mois_couvre_le_fond()
         Dim dossier As String = Installer(1, 1)
         Directory.CreateDirectory(Folder_Calendrier & "en")

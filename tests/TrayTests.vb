@@ -51,6 +51,21 @@ Public Class TrayTests
     End Sub
 
     <Fact>
+    Public Sub La_photo_qui_suit_un_portrait_n_est_pas_sautee()
+        Installer(5, 0)
+        b_AutoAleatoire = False
+        b_Portrait = False
+        Image(xFile_image.GetElementValue("xml/Chemin", "Img2", 0), 300, 400, Drawing.Color.Gray)
+        s_image_index = 1
+
+        Tray.ChangeNOW.PerformClick()
+        b_AutoAleatoire = True
+        b_Portrait = True
+
+        Assert.Equal(xFile_image.GetElementValue("xml/Chemin", "Img3", 0), s_image)
+    End Sub
+
+    <Fact>
     Public Sub Les_archives_reviennent_sur_le_bureau()
         Dim dossier As String = Installer(3, 1)
         b_save = True
