@@ -331,31 +331,29 @@ Public Class Form3
             Select Case i_heure
                 Case "00"
                     If Not jouer_son Then
-                        ' These sound paths are relative to the current working directory, not to
-                        ' exedir.
-                        If b_JouerSon And System.IO.File.Exists("App\COUCOU.WAV") Then
-                            My.Computer.Audio.Play("App\COUCOU.WAV")
+                        If b_JouerSon And System.IO.File.Exists(exedir & "App\COUCOU.WAV") Then
+                            My.Computer.Audio.Play(exedir & "App\COUCOU.WAV")
                             jouer_son = True
                         End If
                     End If
                 Case "15"
                     If Not jouer_son Then
-                        If b_JouerSon And System.IO.File.Exists("App\DONG.WAV") Then
-                            My.Computer.Audio.Play("App\DONG.WAV")
+                        If b_JouerSon And System.IO.File.Exists(exedir & "App\DONG.WAV") Then
+                            My.Computer.Audio.Play(exedir & "App\DONG.WAV")
                             jouer_son = True
                         End If
                     End If
                 Case "30"
                     If Not jouer_son Then
-                        If b_JouerSon And System.IO.File.Exists("App\DONG.WAV") Then
-                            My.Computer.Audio.Play("App\DONG.WAV")
+                        If b_JouerSon And System.IO.File.Exists(exedir & "App\DONG.WAV") Then
+                            My.Computer.Audio.Play(exedir & "App\DONG.WAV")
                             jouer_son = True
                         End If
                     End If
                 Case "45"
                     If Not jouer_son Then
-                        If b_JouerSon And System.IO.File.Exists("App\DONG.WAV") Then
-                            My.Computer.Audio.Play("App\DONG.WAV")
+                        If b_JouerSon And System.IO.File.Exists(exedir & "App\DONG.WAV") Then
+                            My.Computer.Audio.Play(exedir & "App\DONG.WAV")
                             jouer_son = True
                         End If
                     End If
