@@ -1113,14 +1113,14 @@ Module ImageMagick
             End Select
 
             'on vérifie que la photo ne sort pas de l'image de Fond
-            If CInt(Mid(pos_X, 2)) < 0 Or CInt(Mid(pos_X, 2)) + W > desktopW Then
-                ' If the photo leaves the desktop on either side, that axis is recentred on the
-                ' desktop, ignoring the excess offset.
-                pos_X = "+" & Int(desktopW / 2 - W / 2)
+            If CInt(Mid(pos_X, 2)) < Int(W_Fond_E / 2) Or CInt(Mid(pos_X, 2)) + W > Int(W_Fond_E / 2) + desktopW Then
+                ' If the photo leaves the desktop-sized window centred on the background on
+                ' either side, that axis is recentred on that window.
+                pos_X = "+" & Int(W_Fond_E / 2 + desktopW / 2 - W / 2)
             End If
 
-            If CInt(Mid(pos_Y, 2)) < 0 Or CInt(Mid(pos_Y, 2)) + H > desktopH Then
-                pos_Y = "+" & Int(desktopH / 2 - H / 2)
+            If CInt(Mid(pos_Y, 2)) < Int(H_Fond_E / 2) Or CInt(Mid(pos_Y, 2)) + H > Int(H_Fond_E / 2) + desktopH Then
+                pos_Y = "+" & Int(H_Fond_E / 2 + desktopH / 2 - H / 2)
             End If
 
             'création de l'image finale

@@ -52,6 +52,25 @@ Public Class ModesTests
     End Sub
 
     <Fact>
+    Public Sub Une_photo_centree_sur_un_fond_plus_large_reste_au_centre()
+        Dim dossier As String = Installer(1, 0)
+        Image(WallpapersFolder & "large.jpg", 1200, 300, Drawing.Color.Orange)
+        Images_DEF(False)
+        b_Stretch_wallpaper = False
+        index_Effet = 4
+        b_change_fond_ecran_update = True
+
+        SetWallpaper(ImagesFolder & "photo1.jpg", 2)
+        b_Stretch_wallpaper = True
+        index_Effet = 0
+
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Dim milieu As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
+            Assert.True(milieu.B > 120 And milieu.R < 80, milieu.ToString)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Le_calendrier_du_mois_couvre_le_fond()
         Dim dossier As String = Installer(1, 1)
         Directory.CreateDirectory(Folder_Calendrier & "en")
