@@ -337,7 +337,7 @@ Module ImageMagick
     End Sub
 
     Public Sub Legende_image(ByVal Source_path As String, ByVal Destination_path As String, ByVal Fichier_source As String)
-        image_convert(Chr(34) & Source_path & Chr(34) & " -frame 5 -gravity south -background gray -splice 0x20 -annotate +0+5 " & Fichier_source & " " & Chr(34) & Destination_path & Chr(34))
+        image_convert(Chr(34) & Source_path & Chr(34) & " -frame 5 -gravity south -background gray -splice 0x20 -annotate +0+5 " & Chr(34) & Fichier_source & Chr(34) & " " & Chr(34) & Destination_path & Chr(34))
 
     End Sub
 

@@ -33,6 +33,24 @@ Public Class ModesTests
     End Sub
 
     <Fact>
+    Public Sub La_legende_garde_tous_ses_mots()
+        Dim dossier As String = Installer(1, 0)
+        b_change_fond_ecran_update = True
+
+        ImageMagick.Legende_image(ImagesFolder & "photo1.jpg", dossier & "un.png", "ZapWallPaper")
+        ImageMagick.Legende_image(ImagesFolder & "photo1.jpg", dossier & "deux.png", "ZapWallPaper Magick")
+
+        Assert.NotEqual(Legende(dossier & "un.png"), Legende(dossier & "deux.png"))
+    End Sub
+
+    ' The pixels of one row through the caption, at the bottom of the picture.
+    Private Function Legende(ByVal fichier As String) As String
+        Using image As New Drawing.Bitmap(fichier)
+            Return String.Concat(Enumerable.Range(0, image.Width).Select(Function(x) image.GetPixel(x, image.Height - 10).R & ","))
+        End Using
+    End Function
+
+    <Fact>
     Public Sub Une_photo_trop_haute_pour_sa_place_en_bas_est_recentree()
         Dim dossier As String = Installer(1, 0)
         ResolutionMAX_Photo = "80"
