@@ -1604,6 +1604,9 @@ Module Module1
                     Case Else
                         Afficher_message("Pas de filtre sélectionné !")
                 End Select
+            Else
+                ' With no effect enabled, the resized photo is composed as it is.
+                Img_temp_Filtre = Source_path
             End If
 
 

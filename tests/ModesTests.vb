@@ -33,6 +33,24 @@ Public Class ModesTests
     End Sub
 
     <Fact>
+    Public Sub Sans_effet_actif_la_photo_est_composee_telle_quelle()
+        Dim dossier As String = Installer(1, 1)
+        Image(dossier & "Photo-filtre.png", 400, 300, Drawing.Color.Lime)
+        For i As Integer = 1 To NB_Effets
+            Effets(i).enable = False
+        Next
+        b_change_fond_ecran_update = True
+
+        SetWallpaper(ImagesFolder & "photo1.jpg", 2)
+        ChargerEffets()
+
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
+            Assert.True(centre.B > 120 And centre.G < 130, centre.ToString)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub La_legende_garde_tous_ses_mots()
         Dim dossier As String = Installer(1, 0)
         b_change_fond_ecran_update = True
