@@ -486,7 +486,11 @@ Module ImageMagick
                 emplmnt_NS_Frame = 0
             End If
 
+            ' Image_Fond_Photo reads the framed photo's size in-process, so it is made at once.
+            Dim bb_image As Boolean = b_change_fond_ecran_update
+            b_change_fond_ecran_update = True
             Encadrer_Photo(Source_path, Fond_img, .Repertorie & .Fichier, emplmnt_NS_Frame, b_RotateFrame, b_NB_Frame)
+            b_change_fond_ecran_update = bb_image
         End With
 
         ' A new background is picked before compositing, and the black mask is used if s_wallpaper
@@ -975,7 +979,11 @@ Module ImageMagick
             If Not System.IO.File.Exists(Image_Fond) Then
                 Image_Fond = repfond_TMP & "MASK_noir.jpg"
                 If Not System.IO.File.Exists(Image_Fond) Then
+                    ' The background is built from the mask in-process below, so it is made at once.
+                    Dim bb_image As Boolean = b_change_fond_ecran_update
+                    b_change_fond_ecran_update = True
                     Masque_Noir(desktopW, desktopH)
+                    b_change_fond_ecran_update = bb_image
                 End If
             End If
 
@@ -1232,7 +1240,11 @@ Module ImageMagick
 
                     ratio_image = Replace(calcul_ratio_image(Source_path), ",", ".")
 
+                    ' The fitted template's size is read on the next line, so it is made at once.
+                    Dim bb_image As Boolean = b_change_fond_ecran_update
+                    b_change_fond_ecran_update = True
                     Image_resize(Scrap_filtre_Repertoire, desktopW, desktopH, Fond_img)
+                    b_change_fond_ecran_update = bb_image
 
                     size_img = Size_Image(Fond_img)
 
@@ -1372,10 +1384,11 @@ Module ImageMagick
         Dim jpg_to_png As String = repfond_TMP & "JPG_to_PNG.png"
         Dim Photo_img3 As String = repfond_TMP & System.IO.Path.GetFileNameWithoutExtension(Source_path) & ".png"
 
+        ' Both run at once, because Wallpaper_Filtre loads the result in-process.
         'transparent
-        image_convert(Chr(34) & Source_path & Chr(34) & " -fill none -draw " & Chr(34) & "matte 0,0 point" & Chr(34) & " " & Chr(34) & jpg_to_png & Chr(34))
+        image_convert_now(Chr(34) & Source_path & Chr(34) & " -fill none -draw " & Chr(34) & "matte 0,0 point" & Chr(34) & " " & Chr(34) & jpg_to_png & Chr(34))
         ' Dividing alpha by 2 makes the overlay about half as opaque.
-        image_convert(Chr(34) & jpg_to_png & Chr(34) & " -channel Alpha -evaluate Divide 2 " & Chr(34) & Photo_img3 & Chr(34))
+        image_convert_now(Chr(34) & jpg_to_png & Chr(34) & " -channel Alpha -evaluate Divide 2 " & Chr(34) & Photo_img3 & Chr(34))
         Convert_JPG_PNG = Photo_img3
     End Function
 
@@ -1507,7 +1520,12 @@ Module ImageMagick
                     ' The two cached files are reused between calls and rebuilt only when missing
                     ' or after a reset.
                     If Not System.IO.File.Exists(Fond_Calendar) Or Reset_calendar Then
+                        ' InitializePictureBox reads this file in-process below, so it is made at
+                        ' once.
+                        Dim bb_image As Boolean = b_change_fond_ecran_update
+                        b_change_fond_ecran_update = True
                         Image_resize(Fond_Cal, desktopW, desktopH, Fond_Calendar)
+                        b_change_fond_ecran_update = bb_image
                         System.Windows.Forms.Application.DoEvents()
                     End If
                     If Not System.IO.File.Exists(Fond_Calendar2) Or Reset_calendar Then

@@ -1235,7 +1235,7 @@ Module Module1
 
                             ' Mode 2 resizes into Photo-resize.png. Appliquer_Filtre then works
                             ' from that copy, never from the original photo.
-                            ImageMagick.Redimentionner_Image_finale(ResolutionMAX_Photo, s_image, Img_TMP)
+                            ImageMagick.Redimentionner_Image_now(ResolutionMAX_Photo, s_image, Img_TMP)
 
                             ' Appliquer le filtre
                             Appliquer_Filtre(Img_TMP, repfond, True)
@@ -1554,6 +1554,10 @@ Module Module1
 
 
             If Choix_Filtre > 0 Then
+                ' Image_Fond_Photo reads the size of the effect's result in-process, so the effect
+                ' runs at once.
+                Dim bb_image As Boolean = b_change_fond_ecran_update
+                b_change_fond_ecran_update = True
                 Select Case Choix_Filtre
                     ' Noir et Blanc
                     Case 1
@@ -1604,6 +1608,7 @@ Module Module1
                     Case Else
                         Afficher_message("Pas de filtre sélectionné !")
                 End Select
+                b_change_fond_ecran_update = bb_image
             Else
                 ' With no effect enabled, the resized photo is composed as it is.
                 Img_temp_Filtre = Source_path

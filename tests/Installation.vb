@@ -66,6 +66,13 @@ Module Installation
         objet.GetType().GetMethod("On" & evenement, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(objet, {EventArgs.Empty})
     End Sub
 
+    ' Runs the queued steps of a step-by-step change, one a call, as the tray's timer does.
+    Public Sub Etapes()
+        Do While nb_change_fond_ecran > 0
+            exec_prog()
+        Loop
+    End Sub
+
     ' The files that the desktop stand-in was given, in order.
     Public Function Bureau(ByVal dossier As String) As String()
         If Not File.Exists(dossier & "desktop.txt") Then Return New String() {}

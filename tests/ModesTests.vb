@@ -68,6 +68,60 @@ Public Class ModesTests
         End Using
     End Function
 
+    <Theory>
+    <InlineData(2)>
+    <InlineData(3)>
+    <InlineData(5)>
+    Public Sub Pas_a_pas_chaque_mode_compose_le_fond(ByVal mode As Integer)
+        Dim dossier As String = Installer(1, 1)
+        Image(FramesFolder & "cadre1.png", 200, 150, Drawing.Color.Gold)
+        Image(ScrapFolder & "page1.png", 800, 500, Drawing.Color.Pink)
+        Images_DEF(False)
+        b_change_fond_ecran_update = False
+
+        SetWallpaper(ImagesFolder & "photo1.jpg", mode)
+        Etapes()
+
+        Assert.Single(Bureau(dossier))
+    End Sub
+
+    <Fact>
+    Public Sub Pas_a_pas_un_filtre_jpg_couvre_la_photo()
+        Dim dossier As String = Installer(1, 1)
+        Image(ScrapFolder_filtre & "filtre1.jpg", 400, 250, Drawing.Color.Silver)
+        Images_DEF(False)
+        b_change_fond_ecran_update = False
+
+        SetWallpaper(ImagesFolder & "photo1.jpg", 6)
+        Etapes()
+
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
+            Assert.True(centre.R > 80, centre.ToString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Pas_a_pas_le_calendrier_d_un_nouveau_mois_remplace_l_ancien()
+        Dim dossier As String = Installer(0, 0)
+        Image(dossier & "WallPaper.jpg", 640, 400, Drawing.Color.Gray)
+        Image(dossier & "Calendar-resize1.png", 640, 400, Drawing.Color.Blue)
+        Image(dossier & "Calendar-resize2.png", 640, 400, Drawing.Color.Blue)
+        Directory.CreateDirectory(Folder_Calendrier & "en")
+        Image(Folder_Calendrier & "en\" & Format(Date.Today, "yyyy_MM") & ".png", 320, 200, Drawing.Color.Red)
+        OLD_Month = Date.Today.AddMonths(-1).Month
+        b_Calendar = True
+        b_change_fond_ecran_update = False
+
+        ImageMagick.Ajouter_Calendrier(dossier & "WallPaper.jpg")
+        Etapes()
+
+        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
+            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
+            Assert.True(centre.R > 200 And centre.B < 60, centre.ToString)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Une_photo_trop_haute_pour_sa_place_en_bas_est_recentree()
         Dim dossier As String = Installer(1, 0)

@@ -33,6 +33,9 @@ Public Class TrayTests
     <Fact>
     Public Sub Le_minuteur_pas_a_pas_pose_le_fond_quand_les_etapes_sont_faites()
         Dim dossier As String = Installer(3, 1)
+        ' The resize and the effect run at once; the composite and the calendar are the steps.
+        Directory.CreateDirectory(Folder_Calendrier & "en")
+        Image(Folder_Calendrier & "en\" & Format(Date.Today, "yyyy_MM") & ".png", 320, 200, Drawing.Color.Red)
         Tray.ChangeNOW.PerformClick()
         b_AutoChangement = True
         b_OneShot = False
