@@ -73,6 +73,13 @@ Module Installation
         Loop
     End Sub
 
+    ' The colour at the centre of a picture.
+    Public Function Centre(ByVal fichier As String) As Drawing.Color
+        Using dessin As New Bitmap(fichier)
+            Return dessin.GetPixel(dessin.Width \ 2, dessin.Height \ 2)
+        End Using
+    End Function
+
     ' The files that the desktop stand-in was given, in order.
     Public Function Bureau(ByVal dossier As String) As String()
         If Not File.Exists(dossier & "desktop.txt") Then Return New String() {}

@@ -44,10 +44,8 @@ Public Class ModesTests
         SetWallpaper(ImagesFolder & "photo1.jpg", 2)
         ChargerEffets()
 
-        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
-            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
-            Assert.True(centre.B > 120 And centre.G < 130, centre.ToString)
-        End Using
+        Dim couleur As Drawing.Color = Centre(dossier & "WallPaper.jpg")
+        Assert.True(couleur.B > 120 And couleur.G < 130, couleur.ToString)
     End Sub
 
     <Fact>
@@ -95,10 +93,8 @@ Public Class ModesTests
         SetWallpaper(ImagesFolder & "photo1.jpg", 6)
         Etapes()
 
-        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
-            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
-            Assert.True(centre.R > 80, centre.ToString)
-        End Using
+        Dim couleur As Drawing.Color = Centre(dossier & "WallPaper.jpg")
+        Assert.True(couleur.R > 80, couleur.ToString)
     End Sub
 
     <Fact>
@@ -116,10 +112,8 @@ Public Class ModesTests
         ImageMagick.Ajouter_Calendrier(dossier & "WallPaper.jpg")
         Etapes()
 
-        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
-            Dim centre As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
-            Assert.True(centre.R > 200 And centre.B < 60, centre.ToString)
-        End Using
+        Dim couleur As Drawing.Color = Centre(dossier & "WallPaper.jpg")
+        Assert.True(couleur.R > 200 And couleur.B < 60, couleur.ToString)
     End Sub
 
     <Fact>
@@ -154,10 +148,8 @@ Public Class ModesTests
         b_Stretch_wallpaper = True
         index_Effet = 0
 
-        Using fond As New Drawing.Bitmap(dossier & "WallPaper.jpg")
-            Dim milieu As Drawing.Color = fond.GetPixel(fond.Width \ 2, fond.Height \ 2)
-            Assert.True(milieu.B > 120 And milieu.R < 80, milieu.ToString)
-        End Using
+        Dim couleur As Drawing.Color = Centre(dossier & "WallPaper.jpg")
+        Assert.True(couleur.B > 120 And couleur.R < 80, couleur.ToString)
     End Sub
 
     <Fact>
