@@ -23,23 +23,29 @@ Module ImageMagick
                         ' PriorityClass can only be set on a started process, so it is assigned
                         ' after Start. niv_process 0 gives High, 2 gives BelowNormal, and any
                         ' other value gives Normal.
-                        myprocess.Start()
+                        Try
+                            myprocess.Start()
 
-                        Select Case niv_process
-                            Case 0 'hight
-                                myprocess.PriorityClass = ProcessPriorityClass.High
-                            Case 1
-                                myprocess.PriorityClass = ProcessPriorityClass.Normal
-                            Case 2
-                                myprocess.PriorityClass = ProcessPriorityClass.BelowNormal
-                            Case Else
-                                myprocess.PriorityClass = ProcessPriorityClass.Normal
-                        End Select
+                            Select Case niv_process
+                                Case 0 'hight
+                                    myprocess.PriorityClass = ProcessPriorityClass.High
+                                Case 1
+                                    myprocess.PriorityClass = ProcessPriorityClass.Normal
+                                Case 2
+                                    myprocess.PriorityClass = ProcessPriorityClass.BelowNormal
+                                Case Else
+                                    myprocess.PriorityClass = ProcessPriorityClass.Normal
+                            End Select
 
-                        ' This blocks the calling thread until the tool exits, so one call never
-                        ' overlaps the next.
-                        myprocess.WaitForExit()
-                        myprocess.Close()
+                            ' This blocks the calling thread until the tool exits, so one call
+                            ' never overlaps the next.
+                            myprocess.WaitForExit()
+                            myprocess.Close()
+                        Catch ex As Exception
+                            ' A tool that cannot start, or has already exited when its priority
+                            ' is set, still leaves the queue below.
+                            If b_debug Then Afficher_message(ex.Message)
+                        End Try
                     Else
                         ' When the program file is missing, only a message is shown. The entry is
                         ' still removed below, so the queue keeps moving.

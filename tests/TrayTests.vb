@@ -54,6 +54,20 @@ Public Class TrayTests
     End Sub
 
     <Fact>
+    Public Sub Une_etape_qui_ne_demarre_pas_quitte_la_file()
+        Dim dossier As String = Installer(0, 0)
+        Directory.CreateDirectory(dossier & "App")
+        File.WriteAllText(dossier & "App/convert.exe", "")
+        exedir = dossier
+        b_change_fond_ecran_update = False
+        ImageMagick.Masque_Noir(10, 10)
+
+        exec_prog()
+
+        Assert.Equal(0, nb_change_fond_ecran)
+    End Sub
+
+    <Fact>
     Public Sub La_photo_qui_suit_un_portrait_n_est_pas_sautee()
         Installer(5, 0)
         b_AutoAleatoire = False
