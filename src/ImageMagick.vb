@@ -432,8 +432,8 @@ Module ImageMagick
         Try
             Form6.PictureBox1.Visible = False
             Form6.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
-            ' Image.FromFile keeps the file locked until this image is disposed below. An
-            ' exception before that leaves it held.
+            ' Image.FromFile keeps the file locked until this image is disposed below, or in the
+            ' Catch after an exception.
             Form6.PictureBox1.Image = System.Drawing.Image.FromFile(FichierSource)
             OldBmp = New System.Drawing.Bitmap(Form6.PictureBox1.Image)
             NewBmp = New System.Drawing.Bitmap(W, H)
@@ -442,6 +442,8 @@ Module ImageMagick
             ' This draws into exactly WxH with no aspect correction. Callers that want proportions
             ' pass proportional sizes.
             MyGraph.DrawImage(OldBmp, 0, 0, W, H)
+            MyGraph.Dispose()
+            OldBmp.Dispose()
 
             Form6.PictureBox2.Left = 5
             Form6.PictureBox2.Top = 5
@@ -456,6 +458,7 @@ Module ImageMagick
             Form6.PictureBox1.Image.Dispose()
             Form6.PictureBox2.Image.Dispose()
         Catch ex As Exception
+            If Form6.PictureBox1.Image IsNot Nothing Then Form6.PictureBox1.Image.Dispose()
             Afficher_message(ex.Message)
         End Try
     End Sub
@@ -542,6 +545,8 @@ Module ImageMagick
 
             MyGraph = System.Drawing.Graphics.FromImage(NewBmp)
             MyGraph.DrawImage(OldBmp, 0, 0, W, H)
+            MyGraph.Dispose()
+            OldBmp.Dispose()
 
             Form6.PictureBox2.Left = 5
             Form6.PictureBox2.Top = 5
@@ -935,6 +940,7 @@ Module ImageMagick
             With System.Drawing.Image.FromFile(Image_Fond)
                 Dim h As Integer = .Height
                 Dim w As Integer = .Width
+                .Dispose()
 
                 'si la taille de la largeur de l'image est plus grande que la taille de la hauteur
                 'alors il faut verifier si la largeur de l'image dépasse la largeur du bureau

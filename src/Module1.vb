@@ -1310,9 +1310,12 @@ Module Module1
                 ' An image made by Image.FromStream needs its stream open for as long as the image
                 ' lives. Copying it into a new Bitmap lets the stream close at once and releases
                 ' WallPaper.jpg for the next composition.
-                Dim imageFromFile As System.Drawing.Image = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
+                Dim imageFromStream As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                Dim imageFromFile As System.Drawing.Image = New System.Drawing.Bitmap(imageFromStream)
+                imageFromStream.Dispose()
                 fs.Dispose()
                 imageFromFile.Save(repfond_TMP & "WallPaper.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+                imageFromFile.Dispose()
                 ' Action 20 is SPI_SETDESKWALLPAPER. Flags 3 are SPIF_UPDATEINIFILE plus
                 ' SPIF_SENDCHANGE, so the choice is saved in the user profile and announced to
                 ' running programs.
@@ -1479,6 +1482,8 @@ Module Module1
             Dim gh As Graphics = Graphics.FromImage(bmp)
 
             gh.DrawImage(monimage, 0, 0, LargPhoto_temp, HautPhoto_temp)
+            gh.Dispose()
+            monimage.Dispose()
             Form6.PictureBox2.Left = 5
             Form6.PictureBox2.Top = 5
             Form6.PictureBox2.SizeMode = PictureBoxSizeMode.StretchImage
@@ -2764,7 +2769,7 @@ Module Module1
 
     ' Supprimer le fichier config_wallpaper et autres fichiers causant des problèmes 
     Public Sub Calcul_Nb_Wallpaper(ByVal ipath As String)
-        ' The scan uses b_DossierPhotoSousRep, while the index rebuild uses b_DossierFondSousRep.
+        ' The scan uses b_DossierFondSousRep, as the index rebuild does.
         Dim tmp_nb, cpt As Integer
         Dim searchOption1 As System.IO.SearchOption
         Dim tmp_fichier As String
@@ -2776,7 +2781,7 @@ Module Module1
         ' Vérifier Si repertoire existe
         If System.IO.Directory.Exists(ipath) Then
             ' Si sous repertoire est coché
-            If b_DossierPhotoSousRep Then
+            If b_DossierFondSousRep Then
                 searchOption1 = System.IO.SearchOption.AllDirectories
             Else
                 searchOption1 = System.IO.SearchOption.TopDirectoryOnly

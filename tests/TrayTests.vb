@@ -36,6 +36,7 @@ Public Class TrayTests
         ' The resize and the effect run at once; the composite and the calendar are the steps.
         Directory.CreateDirectory(Folder_Calendrier & "en")
         Image(Folder_Calendrier & "en\" & Format(Date.Today, "yyyy_MM") & ".png", 320, 200, Drawing.Color.Red)
+        b_Calendar = True
         Tray.ChangeNOW.PerformClick()
         b_AutoChangement = True
         b_OneShot = False
