@@ -638,7 +638,7 @@ Partial Public Class Form2
     End Sub
 
     Private Sub chkAleatoire_wallpaper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAleatoire_wallpaper.Click
-        b_AutoAleatoire = chkAleatoire.Checked
+        b_AutoAleatoire_Fond = chkAleatoire_wallpaper.Checked
     End Sub
 
     Private Sub chkAleatoire_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAleatoire.CheckedChanged
@@ -646,7 +646,7 @@ Partial Public Class Form2
     End Sub
 
     Private Sub chkAleatoire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAleatoire.Click
-        b_AutoAleatoire_Fond = chkAleatoire_wallpaper.Checked
+        b_AutoAleatoire = chkAleatoire.Checked
     End Sub
 
     Private Sub cmb_Emplacement_Photo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Emplacement_Photo.SelectedIndexChanged

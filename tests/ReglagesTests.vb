@@ -38,6 +38,23 @@ Public Class ReglagesTests
     End Sub
 
     <Fact>
+    Public Sub Chaque_case_au_hasard_regle_son_propre_ordre()
+        Installer(1, 1)
+        b_AutoAleatoire = True
+        b_AutoAleatoire_Fond = True
+        Dim fenetre As Form2 = Reglages(1)
+
+        Lever(fenetre.chkAleatoire_wallpaper, "Click")
+        Assert.False(b_AutoAleatoire_Fond)
+        Assert.True(b_AutoAleatoire)
+        Lever(fenetre.chkAleatoire, "Click")
+        Assert.False(b_AutoAleatoire)
+        fenetre.Close()
+        b_AutoAleatoire = True
+        b_AutoAleatoire_Fond = True
+    End Sub
+
+    <Fact>
     Public Sub Le_fond_choisi_est_applique_avec_son_filtre()
         Dim dossier As String = Installer(1, 1)
         Dim fenetre As Form2 = Reglages(1)
