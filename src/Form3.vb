@@ -18,9 +18,9 @@ Public Class Form3
         Visible = False
 
         If My.Computer.FileSystem.SpecialDirectories.MyPictures <> Nothing Then
-            Folder_ZapWallPaper = Good_DIR(My.Computer.FileSystem.SpecialDirectories.MyDocuments)
-        Else
             Folder_ZapWallPaper = Good_DIR(My.Computer.FileSystem.SpecialDirectories.MyPictures)
+        Else
+            Folder_ZapWallPaper = Good_DIR(My.Computer.FileSystem.SpecialDirectories.MyDocuments)
         End If
 
         Folder_CurrentUser = Good_DIR(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData)

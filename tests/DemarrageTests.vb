@@ -56,6 +56,19 @@ Public Class DemarrageTests
     End Sub
 
     <Fact>
+    Public Sub Le_premier_demarrage_place_le_dossier_du_programme_dans_les_images()
+        Installer(1, 1)
+        File.Delete(Good_DIR(FileIO.SpecialDirectories.CurrentUserApplicationData) & "ZWPM-Config.xml")
+
+        Lever(Tray, "Load")
+        Tray.Actualiser_Affichage_Temps(False)
+        Tray.ntInc.Visible = False
+        Directory.Delete(Folder_CurrentUser, True)
+
+        Assert.Equal(Good_DIR(FileIO.SpecialDirectories.MyPictures), Folder_ZapWallPaper)
+    End Sub
+
+    <Fact>
     Public Sub Un_nouveau_mois_au_demarrage_est_retenu()
         Installer(1, 1)
         Fich_Config_Utilisateur = Good_DIR(FileIO.SpecialDirectories.CurrentUserApplicationData) & "ZWPM-Config.xml"
