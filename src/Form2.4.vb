@@ -562,6 +562,10 @@ Partial Public Class Form2
         Dim i_Height, i_Width As Integer
         Dim im_Frame As Image
 
+        ' The photo measured is the one ZAP_Cadre frames: the selected one, or the first.
+        If VSB_Photo.Value <= 0 AndAlso (nb_images > 0 And VSB_Photo.Maximum > 0) Then VSB_Photo.Value = 1
+        If VSB_Photo.Value > 0 Then s_image = xFile_image.GetElementValue("xml/Chemin", "Img" & VSB_Photo.Value, 0)
+        If Not File.Exists(s_image) Then Exit Sub
         im_Frame = Image.FromFile(s_image)
         i_Height = im_Frame.Height
         i_Width = im_Frame.Width

@@ -6,6 +6,10 @@ Partial Public Class Form2
     ''' instead.
     ''' </summary>
     Private Sub btn_ZAP_Theme_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ZAP_Theme.Click
+        ' The photo measured is the one the theme takes: the selected one, or the first.
+        If VSB_Photo.Value <= 0 AndAlso (nb_images > 0 And VSB_Photo.Maximum > 0) Then VSB_Photo.Value = 1
+        If VSB_Photo.Value > 0 Then s_image = xFile_image.GetElementValue("xml/Chemin", "Img" & VSB_Photo.Value, 0)
+        If Not System.IO.File.Exists(s_image) Then Exit Sub
         ' Image.FromFile keeps the file locked until Dispose, so only the size is read and the
         ' image is released before any processing starts.
         Dim img As Image = Image.FromFile(s_image)

@@ -141,6 +141,22 @@ Public Class ReglagesTests
     End Sub
 
     <Fact>
+    Public Sub Le_cadre_mesure_la_photo_qu_il_encadre()
+        Dim dossier As String = Installer(1, 1)
+        Image(FramesFolder & "cadre1.png", 200, 150, Drawing.Color.Gold)
+        Chargerframes()
+        b_Cadre = True
+        Dim fenetre As Form2 = Reglages(3)
+        s_image = dossier & "effacee.jpg"
+
+        fenetre.btn_ZAP_Frame.PerformClick()
+        fenetre.Close()
+        b_Cadre = False
+
+        Assert.Single(Bureau(dossier))
+    End Sub
+
+    <Fact>
     Public Sub Les_cases_d_un_filtre_sont_enregistrees_dans_son_ini()
         Installer(1, 1)
         Image(ScrapFolder_filtre & "filtre1.png", 400, 250, Drawing.Color.Silver)
