@@ -30,11 +30,11 @@ Partial Public Class Form2
     ''' sample photo, then restores the user's photo and calendar setting.
     ''' </summary>
     Private Sub btn_ZAP_Theme_MINI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ZAP_Theme_MINI.Click
+        ' ZAP_Theme reads the globals s_image and b_Calendar, so both are saved here and put back
+        ' once the preview has been written, or has failed.
+        Dim Old_S_image As String = s_image
+        Dim OLD_b_Calendar As Boolean = Module1.b_Calendar
         Try
-            ' ZAP_Theme reads the globals s_image and b_Calendar, so both are saved here and put
-            ' back once the preview has been written.
-            Dim Old_S_image As String = s_image
-            Dim OLD_b_Calendar As Boolean = Module1.b_Calendar
             ' Every theme preview is rendered from this same sample photo, not from the user's
             ' current image.
             s_image = exedir & "App\photo.jpg"
@@ -62,11 +62,12 @@ Partial Public Class Form2
             ' Refreshes the theme at the combo's selected index after its preview file has
             ' changed.
             Call Update_Theme(cmbTheme.SelectedIndex)
-            s_image = Old_S_image
-            Module1.b_Calendar = OLD_b_Calendar
         Catch ex As Exception
             ' Any failure along the chain is shown as a message and is not rethrown.
             Afficher_message(ex.Message)
+        Finally
+            s_image = Old_S_image
+            Module1.b_Calendar = OLD_b_Calendar
         End Try
     End Sub
 

@@ -207,6 +207,25 @@ Public Class ReglagesTests
     End Sub
 
     <Fact>
+    Public Sub Un_apercu_sans_theme_choisi_rend_la_photo_et_le_calendrier()
+        Dim dossier As String = Installer(1, 1)
+        Theme()
+        ChargerThemes()
+        Image(dossier & "WallPaper.bmp", 640, 400, Drawing.Color.Gray)
+        b_Calendar = True
+        Dim fenetre As Form2 = Reglages(4)
+        Dim photo As String = s_image
+        ' What a choice made with the keyboard leaves under Mono, or a name typed in the box.
+        fenetre.cmbTheme.SelectedIndex = -1
+
+        fenetre.btn_ZAP_Theme_MINI.PerformClick()
+        fenetre.Close()
+
+        Assert.True(b_Calendar)
+        Assert.Equal(photo, s_image)
+    End Sub
+
+    <Fact>
     Public Sub A_propos_montre_la_version_et_la_description()
         Installer(0, 0)
         Dim fenetre As New About
