@@ -186,6 +186,8 @@ Partial Public Class Form2
             End If
 
         Catch ex As Exception
+            b_change_fond_ecran_update = False
+            If b_debug Then Afficher_message(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -231,6 +233,8 @@ Partial Public Class Form2
                 End If
             End If
         Catch ex As Exception
+            b_change_fond_ecran_update = False
+            If b_debug Then Afficher_message(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -278,6 +282,9 @@ Partial Public Class Form2
             End If
 
         Catch ex As Exception
+            b_frames_rnd = True
+            b_change_fond_ecran_update = False
+            If b_debug Then Afficher_message(ex.Message)
         End Try
     End Sub
 

@@ -985,7 +985,8 @@ Public Class Form3
             End If
 
         Catch ex As Exception
-
+            b_change_fond_ecran_update = False
+            If b_debug Then Afficher_message(ex.Message)
         End Try
 
 
