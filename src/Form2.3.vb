@@ -173,9 +173,9 @@ Partial Public Class Form2
             b_AutoAleatoire_Fond = chkAleatoire_wallpaper.Checked
             b_JouerSon = chkJouerSon.Checked
 
-            ' CInt throws on text that is not numeric. That jumps straight to the Catch, so none
-            ' of the options below are applied or saved.
-            t_change = CInt(ComboBox_Temps.Text)
+            ' Text that is not a number leaves the interval, and the archive count below, as they
+            ' were, so the other options are still applied and saved.
+            If IsNumeric(ComboBox_Temps.Text) Then t_change = CInt(ComboBox_Temps.Text)
             ' A zero or negative interval falls back to 5 minutes.
             If t_change <= 0 Then
                 t_change = 5
@@ -186,7 +186,7 @@ Partial Public Class Form2
             t_change_sec = CInt((t_change * 60) / 10)
 
             b_save = chk_save_last_wallpaper.Checked
-            save_max = CInt(ComboBox_wallpaper_save.Text)
+            If IsNumeric(ComboBox_wallpaper_save.Text) Then save_max = CInt(ComboBox_wallpaper_save.Text)
 
             b_Effet = chk_Effet.Checked
 
@@ -251,10 +251,9 @@ Partial Public Class Form2
 
             ' The tray tooltip and icon reflect whether auto-change is on.
             If b_AutoChangement Then
-                ' This is read again from the combo text, not from t_change. c_temps holds one
-                ' less than the chosen minutes and the tooltip adds the 1 back. For example, 10
-                ' gives c_temps 9 and the tooltip shows "~10 min".
-                c_temps = CInt(ComboBox_Temps.Text) - 1
+                ' c_temps holds one less than the stored interval and the tooltip adds the 1 back.
+                ' For example, 10 gives c_temps 9 and the tooltip shows "~10 min".
+                c_temps = t_change - 1
                 Form3.ntInc.Text = Lang_Form3(22) & " ~" & c_temps + 1 & " min"
                 Form3.ntInc.Icon = My.Resources.BE_SCREEN_AUTO
             Else
@@ -282,6 +281,7 @@ Partial Public Class Form2
 
 
     Private Sub Afficher_Miniature_Fond(index As Integer)
+        Dim ancienne As Image = Nothing
 
         Try
             ' Scroll position 0 is reserved for random mode and shows random.jpg. Positions
@@ -292,7 +292,9 @@ Partial Public Class Form2
                 ' If the listed file no longer exists, the previous thumbnail stays on screen and
                 ' only s_wallpaper changes.
                 If File.Exists(s_wallpaper) Then
-                    ' Image.FromFile keeps the file locked until the Image is disposed.
+                    ' Image.FromFile keeps the file locked until the Image is disposed, so the
+                    ' thumbnail it replaces is disposed.
+                    ancienne = PB_WallPaper.Image
                     PB_WallPaper.Image = Image.FromFile(s_wallpaper)
                 End If
             Else
@@ -300,10 +302,12 @@ Partial Public Class Form2
                 s_wallpaper_index = 0
                 Dim r_image As String = exedir & "App\" & "random.jpg"
                 If File.Exists(r_image) Then
+                    ancienne = PB_WallPaper.Image
                     PB_WallPaper.Image = Image.FromFile(r_image)
 
                 End If
             End If
+            If ancienne IsNot Nothing Then ancienne.Dispose()
             ' Called on both the success and the exception path, so it runs after every thumbnail
             ' attempt.
             SetProcessWorkingSetSize()
@@ -316,21 +320,25 @@ Partial Public Class Form2
     End Sub
 
     Private Sub Afficher_Miniature_Photo(index As Integer)
+        Dim ancienne As Image = Nothing
 
         Try
             ' As for wallpapers, 0 means random and photos are numbered from 1 as "Img" & index.
             If index > 0 Then
                 s_image = xFile_image.GetElementValue("xml/Chemin", "Img" & index, 0)
                 If File.Exists(s_image) Then
+                    ancienne = PB_Photo.Image
                     PB_Photo.Image = Image.FromFile(s_image)
                 End If
 
             Else
                 Dim r_image As String = exedir & "App\" & "random.jpg"
                 If File.Exists(r_image) Then
+                    ancienne = PB_Photo.Image
                     PB_Photo.Image = Image.FromFile(r_image)
                 End If
             End If
+            If ancienne IsNot Nothing Then ancienne.Dispose()
             SetProcessWorkingSetSize()
         Catch ex As Exception
             If b_debug Then
@@ -375,9 +383,11 @@ Partial Public Class Form2
                 ' with a separator.
                 image_theme = [Themes](index).Repertoire & "screen.jpg"
                 If File.Exists(image_theme) Then
-                    Dim snap_bmp As New FileStream(image_theme, FileMode.Open)
-                    PB_Theme.Image = Bitmap.FromStream(snap_bmp)
-                    snap_bmp.Dispose()
+                    ' The preview is copied out of the stream, which is then closed even when the
+                    ' file cannot be decoded, so screen.jpg stays free to be rewritten.
+                    Using snap_bmp As New FileStream(image_theme, FileMode.Open), snap As Image = Bitmap.FromStream(snap_bmp)
+                        PB_Theme.Image = New Bitmap(snap)
+                    End Using
 
                 End If
             ElseIf File.Exists(image_theme_random) Then

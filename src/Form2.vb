@@ -27,14 +27,14 @@ Partial Public Class Form2
 
             ' Settings are saved before the countdown display resumes.
             Valider_Options()
-            Form3.Actualiser_Affichage_Temps(True)
-            SetProcessWorkingSetSize()
-            ' This is cleared last. If any earlier step throws, the catch skips this line and
-            ' b_form2 stays True.
-            b_form2 = False
 
         Catch ex As Exception
             If b_debug Then Afficher_message(ex.Message)
+        Finally
+            ' The countdown display resumes and the flag is cleared even when saving fails.
+            Form3.Actualiser_Affichage_Temps(True)
+            SetProcessWorkingSetSize()
+            b_form2 = False
         End Try
     End Sub
 
