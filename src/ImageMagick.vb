@@ -280,10 +280,10 @@ Module ImageMagick
         Dim cadre As String
         Dim rnd_val As Integer
 
-        Dim Rnd_val2 As New Random
+        Dim hasard As New Random
         ' 1..8, because the upper bound is exclusive. A new Random per call is clock-seeded, so
         ' calls in quick succession can give the same colour.
-        rnd_val = Rnd_val2.Next(1, 9)
+        rnd_val = hasard.Next(1, 9)
 
         Select Case rnd_val
             Case 1
@@ -350,17 +350,17 @@ Module ImageMagick
     Public Sub Rotate_image(ByVal Source_path As String)
         If b_rotate_photo Then
             Dim rnd_val As Integer
-            Dim rnd_value As New Random
+            Dim hasard As New Random
             Dim ValueRotate As String
             ' Successive calls alternate the tilt direction. The magnitude is 3..7 degrees, and
             ' the exposed corners are transparent.
             If b_rotate Then
                 b_rotate = False
-                rnd_val = rnd_value.Next(3, 8)
+                rnd_val = hasard.Next(3, 8)
                 ValueRotate = "-rotate +" & rnd_val
             Else
                 b_rotate = True
-                rnd_val = rnd_value.Next(3, 8)
+                rnd_val = hasard.Next(3, 8)
                 ValueRotate = "-rotate -" & rnd_val
             End If
             image_convert(Chr(34) & Source_path & Chr(34) & " -background transparent " & ValueRotate & " " & Chr(34) & Source_path & Chr(34))
@@ -383,7 +383,6 @@ Module ImageMagick
         Dim H As Integer
         Dim W As Integer
         Dim R As Integer
-        Dim W2 As String
         ' The result is a percentage of the desktop, with 60 when Resolution is not numeric. For
         ' example, 50 on 1920x1080 gives "960x540". Assigning the Double to Integer rounds it.
         If IsNumeric(Resolution) Then
@@ -399,21 +398,21 @@ Module ImageMagick
 
     Public Sub Redimentionner_Image_finale(ByVal Resolution As String, ByVal path_source As String, ByVal path_destination As String)
         Dim command As String
-        Dim W2 As String
+        Dim taille As String
 
-        W2 = Redimentionner(Resolution)
+        taille = Redimentionner(Resolution)
 
-        command = Chr(34) & path_source & Chr(34) & " -background None -resize " & W2 & " " & Chr(34) & path_destination & Chr(34)
+        command = Chr(34) & path_source & Chr(34) & " -background None -resize " & taille & " " & Chr(34) & path_destination & Chr(34)
         image_convert(command)
     End Sub
 
     Public Sub Redimentionner_Image_now(ByVal Resolution As String, ByVal path_source As String, ByVal path_destination As String)
         Dim command As String
-        Dim W2 As String
+        Dim taille As String
 
-        W2 = Redimentionner(Resolution)
+        taille = Redimentionner(Resolution)
 
-        command = Chr(34) & path_source & Chr(34) & " -background None -resize " & W2 & " " & Chr(34) & path_destination & Chr(34)
+        command = Chr(34) & path_source & Chr(34) & " -background None -resize " & taille & " " & Chr(34) & path_destination & Chr(34)
         image_convert_now(command)
     End Sub
 
@@ -469,8 +468,8 @@ Module ImageMagick
     ''' </summary>
     Public Sub Wallpaper_Frame(ByVal Source_path As String, ByVal Destination_path As String, ByVal b_Fond_change As Boolean, ByVal num As Integer)
 
-        Dim emplmnt_NS_Frame As Integer
-        Dim i As Integer
+        Dim marge_Cadre As Integer
+        Dim pourcentage As Integer
         Dim Fond_img As String = repfond_TMP & "Photo-cadre.png"
         Dim val_Frame As Frame
 
@@ -486,20 +485,20 @@ Module ImageMagick
         With val_Frame
             If IsNumeric(.C) Then
                 If IsNumeric(ResolutionMAX_Frame) Then
-                    i = ResolutionMAX_Frame
-                    emplmnt_NS_Frame = Int(.C) * (i + 20) / 100
+                    pourcentage = ResolutionMAX_Frame
+                    marge_Cadre = Int(.C) * (pourcentage + 20) / 100
                 Else
-                    emplmnt_NS_Frame = .C
+                    marge_Cadre = .C
                 End If
             Else
-                emplmnt_NS_Frame = 0
+                marge_Cadre = 0
             End If
 
             ' Image_Fond_Photo reads the framed photo's size in-process, so it is made at once.
-            Dim bb_image As Boolean = b_change_fond_ecran_update
+            Dim b_update_avant As Boolean = b_change_fond_ecran_update
             b_change_fond_ecran_update = True
-            Encadrer_Photo(Source_path, Fond_img, .Repertorie & .Fichier, emplmnt_NS_Frame, b_RotateFrame, b_NB_Frame)
-            b_change_fond_ecran_update = bb_image
+            Encadrer_Photo(Source_path, Fond_img, .Repertorie & .Fichier, marge_Cadre, b_RotateFrame, b_NB_Frame)
+            b_change_fond_ecran_update = b_update_avant
         End With
 
         ' A new background is picked before compositing, and the black mask is used if s_wallpaper
@@ -533,12 +532,12 @@ Module ImageMagick
             Form6.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
             Form6.PictureBox1.Image = System.Drawing.Image.FromFile(FichierSource)
 
-            Dim str As String() = Split(Size, "x")
+            Dim dimensions As String() = Split(Size, "x")
             Dim H As Integer
             Dim W As Integer
 
-            W = str(0)
-            H = str(1)
+            W = dimensions(0)
+            H = dimensions(1)
             OldBmp = New System.Drawing.Bitmap(Form6.PictureBox1.Image)
 
             NewBmp = New System.Drawing.Bitmap(W, H)
@@ -599,14 +598,11 @@ Module ImageMagick
                 Form6.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
                 Form6.PictureBox1.Image = System.Drawing.Image.FromFile(FichierSource)
 
-                Dim str As String
-
                 W = Form6.PictureBox1.Width
                 H = Form6.PictureBox1.Height
-                str = W & "x" & H
                 Form6.PictureBox1.Image.Dispose()
 
-                Size_Image = str
+                Size_Image = W & "x" & H
             Else
                 Size_Image = Nothing
             End If
@@ -621,8 +617,7 @@ Module ImageMagick
     ''' Source_path is overwritten.
     ''' </summary>
     Public Sub Encadrer_Photo(ByVal Source_path As String, ByVal Destination_path As String, ByVal cadre As String, ByVal C As Integer, ByVal b_rotation As Boolean, ByVal b_NB As Boolean)
-        Dim Size, Photo_Resize, PR As String
-        Dim emplacement As Integer
+        Dim Size As String
         Dim Fond_img As String = repfond_TMP & "Cadre-resize.png"
         Dim H, W As Integer
 
@@ -630,15 +625,14 @@ Module ImageMagick
 
         Call Redimentionner_Cadre(cadre, Size, Fond_img)
 
-        Dim str As String() = Split(Size, "x")
-        W = str(0) - C
-        H = str(1) - C
-        Photo_Resize = W & "x" & H
+        Dim dimensions As String() = Split(Size, "x")
+        W = dimensions(0) - C
+        H = dimensions(1) - C
 
         ' For example, 800x600 with C = 40 fits into 760x560 and is padded back to 800x600,
         ' leaving 20 px per side. -resize keeps the aspect ratio, so one side may get a wider
         ' band.
-        image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W & "x" & H & " -gravity center -extent " & str(0) & "x" & str(1) & " " & Chr(34) & Source_path & Chr(34))
+        image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W & "x" & H & " -gravity center -extent " & dimensions(0) & "x" & dimensions(1) & " " & Chr(34) & Source_path & Chr(34))
 
         If b_NB Then
             Call Noir_et_blanc(Source_path, Source_path)
@@ -655,23 +649,13 @@ Module ImageMagick
     Public Sub Creer_Theme(ByVal Destination_path As String, ByVal num As Integer)
 
 
-        Dim P1 As Integer
-        Dim P1_p As Integer
-        Dim P2 As Integer
-        Dim P2_p As Integer
-        Dim P3 As Integer
-        Dim P3_p As Integer
-        Dim ResolutionMAX_Theme_W_P As Integer
-        Dim ResolutionMAX_Theme_H_P As Integer
-        Dim ResolutionMAX_Theme_W As Integer
-        Dim ResolutionMAX_Theme_H As Integer
-
         ' Creer_Theme reads files it has just produced (Fond_img, Photo_gif1..3) with
         ' Image.FromFile, so the conversions must run at once. The flag is saved here, forced to
-        ' True at 645 and put back at 755.
-        Dim bb_image As Boolean = b_change_fond_ecran_update
+        ' True before the first conversion and put back once the decorations under the frame are
+        ' placed.
+        Dim b_update_avant As Boolean = b_change_fond_ecran_update
 
-        Dim emplmnt_NS_Frame As Integer
+        Dim marge_Cadre As Integer
 
         Dim P1_t As Boolean = False
         Dim P2_t As Boolean = False
@@ -682,7 +666,7 @@ Module ImageMagick
         Dim Photo_gif1 As String = repfond_TMP & "img1.gif"
         Dim Photo_gif2 As String = repfond_TMP & "img2.gif"
         Dim Photo_gif3 As String = repfond_TMP & "img3.gif"
-        Dim img_array As Integer
+        Dim pourcentage As Integer
         Dim Val_Theme As Theme
 
 
@@ -739,24 +723,23 @@ Module ImageMagick
 
             If CInt(.Cadre) > 0 Then
                 If IsNumeric(ResolutionMAX_Theme) Then
-                    img_array = ResolutionMAX_Theme
+                    pourcentage = ResolutionMAX_Theme
                     ' The frame margin is Cadre percent of ResolutionMAX_Theme, or the raw Cadre
                     ' when that is not numeric.
-                    emplmnt_NS_Frame = CInt(.Cadre) * img_array / 100
+                    marge_Cadre = CInt(.Cadre) * pourcentage / 100
                 Else
-                    emplmnt_NS_Frame = .Cadre
+                    marge_Cadre = .Cadre
                 End If
             Else
-                emplmnt_NS_Frame = 0
+                marge_Cadre = 0
             End If
 
-            Call Encadrer_Photo(Photo_img, Fond_img, Cadre, emplmnt_NS_Frame, False, b_NB_theme)
+            Call Encadrer_Photo(Photo_img, Fond_img, Cadre, marge_Cadre, False, b_NB_theme)
 
             Dim image As System.Drawing.Image = System.Drawing.Image.FromFile(Fond_img)
             Dim w1_maxbg, h1_maxbg, w1_bg, h1_bg, PW1_bg, PH1_bg As Integer
-            Dim w2_maxbg, h2_maxbg, w2_bg, h2_bg, PW2_bg, PH2_bg As Integer
-            Dim w3_maxbg, h3_maxbg, w3_bg, h3_bg, PW3_bg, PH3_bg As Integer
-            Dim w2bg, h2bg As Integer
+            Dim w2_maxbg, h2_maxbg, PW2_bg, PH2_bg As Integer
+            Dim w3_maxbg, h3_maxbg, PW3_bg, PH3_bg As Integer
 
             w1_bg = image.Width
             h1_bg = image.Height
@@ -765,17 +748,17 @@ Module ImageMagick
             ' Decorations are scaled by ResolutionMAX_Theme+20 percent, for example 80 gives 100
             ' and 60 gives 80. Otherwise they stay at 100.
             If IsNumeric(ResolutionMAX_Theme) Then
-                img_array = ResolutionMAX_Theme
-                img_array = img_array + 20
+                pourcentage = ResolutionMAX_Theme
+                pourcentage = pourcentage + 20
             Else
-                img_array = 100
+                pourcentage = 100
             End If
 
             If System.IO.File.Exists(photo1) Then
 
                 Dim image_p1 As System.Drawing.Image = System.Drawing.Image.FromFile(photo1)
 
-                Call Image_resize(photo1, image_p1.Width * img_array / 100, image_p1.Height * img_array / 100, Photo_gif1)
+                Call Image_resize(photo1, image_p1.Width * pourcentage / 100, image_p1.Height * pourcentage / 100, Photo_gif1)
                 image_p1.Dispose()
 
                 Dim image_g1 As System.Drawing.Image = System.Drawing.Image.FromFile(Photo_gif1)
@@ -786,10 +769,10 @@ Module ImageMagick
                 ' The decoration's centre sits on the framed photo's top-left corner plus the
                 ' scaled offset. For example, with a 1920x1080 desktop, an 800x600 frame and a
                 ' 100x100 decoration, this is 960-400-50 = 510.
-                w1_maxbg = desktopW / 2 - w1_bg / 2 + PW1_bg + .Img1_X * img_array / 100
-                h1_maxbg = desktopH / 2 - h1_bg / 2 + PH1_bg + .Img1_Y * img_array / 100
+                w1_maxbg = desktopW / 2 - w1_bg / 2 + PW1_bg + .Img1_X * pourcentage / 100
+                h1_maxbg = desktopH / 2 - h1_bg / 2 + PH1_bg + .Img1_Y * pourcentage / 100
 
-                ' P = 0 puts the decoration under the frame, P = 1 adds it after the frame at 763.
+                ' P = 0 puts the decoration under the frame, P = 1 adds it after the frame, below.
                 If .P1 = 0 Then
                     Call Theme_Ajouter_Image(Photo_gif1, Fond_img2, Destination_path, True, w1_maxbg, h1_maxbg)
                     P1_t = True
@@ -798,8 +781,7 @@ Module ImageMagick
 
             If System.IO.File.Exists(photo2) Then
                 Dim image_p2 As System.Drawing.Image = System.Drawing.Image.FromFile(photo2)
-                Dim w2_img, h2_img As Integer
-                Call Image_resize(photo2, image_p2.Width * img_array / 100, image_p2.Height * img_array / 100, Photo_gif2)
+                Call Image_resize(photo2, image_p2.Width * pourcentage / 100, image_p2.Height * pourcentage / 100, Photo_gif2)
                 image_p2.Dispose()
 
                 Dim image_g2 As System.Drawing.Image = System.Drawing.Image.FromFile(Photo_gif2)
@@ -809,8 +791,8 @@ Module ImageMagick
 
                 ' Image 2 is anchored at the frame's top-right corner, and image 3 below at its
                 ' bottom centre.
-                w2_maxbg = desktopW / 2 + w1_bg / 2 + PW2_bg + .Img2_X * img_array / 100
-                h2_maxbg = desktopH / 2 - h1_bg / 2 + PH2_bg + .Img2_Y * img_array / 100
+                w2_maxbg = desktopW / 2 + w1_bg / 2 + PW2_bg + .Img2_X * pourcentage / 100
+                h2_maxbg = desktopH / 2 - h1_bg / 2 + PH2_bg + .Img2_Y * pourcentage / 100
 
                 If .P2 = 0 Then
 
@@ -827,10 +809,7 @@ Module ImageMagick
 
             If System.IO.File.Exists(photo3) Then
                 Dim image_p3 As System.Drawing.Image = System.Drawing.Image.FromFile(photo3)
-                Dim c_w3 As Integer
-                Dim c_h3 As Integer
-
-                Call Image_resize(photo3, image_p3.Width * img_array / 100, image_p3.Height * img_array / 100, Photo_gif3)
+                Call Image_resize(photo3, image_p3.Width * pourcentage / 100, image_p3.Height * pourcentage / 100, Photo_gif3)
                 image_p3.Dispose()
 
                 Dim image_g3 As System.Drawing.Image = System.Drawing.Image.FromFile(Photo_gif3)
@@ -838,8 +817,8 @@ Module ImageMagick
                 PH3_bg = -Int(image_g3.Height / 2)
                 image_g3.Dispose()
 
-                w3_maxbg = desktopW / 2 + PW3_bg + .Img3_X * img_array / 100
-                h3_maxbg = desktopH / 2 + h1_bg / 2 + PH3_bg + .Img3_Y * img_array / 100
+                w3_maxbg = desktopW / 2 + PW3_bg + .Img3_X * pourcentage / 100
+                h3_maxbg = desktopH / 2 + h1_bg / 2 + PH3_bg + .Img3_Y * pourcentage / 100
 
                 If .P3 = 0 Then
                     If P1_t Or P2_t Then
@@ -854,7 +833,7 @@ Module ImageMagick
             ' From here on the steps may be queued again, because nothing after this line reads a
             ' generated file in-process. The frame composite and the above-frame decorations
             ' follow the caller's mode.
-            b_change_fond_ecran_update = bb_image
+            b_change_fond_ecran_update = b_update_avant
 
             ' The frame goes onto the layered result, or onto the bare background when no
             ' decoration was placed under it.
@@ -931,7 +910,6 @@ Module ImageMagick
     Public Sub Image_Fond_seule_sans_deformation(ByVal Image_Fond As String, ByVal Destination_path As String)
 
         If System.IO.File.Exists(Image_Fond) Then
-            Dim ratio_image As Double
             Dim FR As Double
             Dim Rimage As Double
             Dim h2 As Integer
@@ -979,12 +957,10 @@ Module ImageMagick
 
         If System.IO.File.Exists(Source_path) Then
             Dim conv_pos As Integer
-            Dim Rnd_val2 As New Random
+            Dim hasard As New Random
             Dim Fond_img As String = repfond_TMP & "Fond-resize.jpg"
             Dim Size_PhotoFond As String
-            Dim estimate As String
-            Dim Slength As String
-            Dim l2() As String
+            Dim Size_Photo As String
 
             ' A missing background falls back to the black mask, which is generated at desktop
             ' size if absent.
@@ -992,10 +968,10 @@ Module ImageMagick
                 Image_Fond = repfond_TMP & "MASK_noir.jpg"
                 If Not System.IO.File.Exists(Image_Fond) Then
                     ' The background is built from the mask in-process below, so it is made at once.
-                    Dim bb_image As Boolean = b_change_fond_ecran_update
+                    Dim b_update_avant As Boolean = b_change_fond_ecran_update
                     b_change_fond_ecran_update = True
                     Masque_Noir(desktopW, desktopH)
-                    b_change_fond_ecran_update = bb_image
+                    b_change_fond_ecran_update = b_update_avant
                 End If
             End If
 
@@ -1027,13 +1003,12 @@ Module ImageMagick
             'Création de l'image du fond terminé
 
 
-            Slength = Size_Image(Source_path)
+            Size_Photo = Size_Image(Source_path)
 
-            Dim l1() As String = Split(Slength, "x")
+            Dim l1() As String = Split(Size_Photo, "x")
 
             Dim W As Integer
             Dim H As Integer
-            Dim Root As String
 
             W = l1(0)
             H = l1(1)
@@ -1043,7 +1018,7 @@ Module ImageMagick
 
             If Emplacement_Photo = 0 Then
                 ' 0 means a random anchor from 1..5. Any value outside 1..5 is treated as centre.
-                conv_pos = Rnd_val2.Next(1, 6)
+                conv_pos = hasard.Next(1, 6)
             Else
                 conv_pos = Emplacement_Photo
             End If
@@ -1157,7 +1132,7 @@ Module ImageMagick
         Dim num_value As Integer
         Dim list_num() As Integer
         Try
-            Dim value_cpte As New Random
+            Dim hasard As New Random
             Dim cpte As Integer = 0
             Dim rnd_val As Integer = 0
 
@@ -1176,7 +1151,7 @@ Module ImageMagick
             If cpte > 0 Then
                 ' The range is 1..cpte inclusive, because the upper bound of Random.Next is
                 ' exclusive.
-                rnd_val = value_cpte.Next(1, cpte + 1)
+                rnd_val = hasard.Next(1, cpte + 1)
             End If
 
             enable_index_Effet = list_num(rnd_val)
@@ -1196,8 +1171,6 @@ Module ImageMagick
         Try
             If System.IO.File.Exists(Source_path) Then
                 Dim Fond_img As String = repfond_TMP & "Fond-resize.png"
-                Dim Photo_img2 As String = repfond_TMP & "Fond-resize-JPG.jpg"
-                Dim Photo_img3 As String = repfond_TMP & "Fond-resize-GIF.png"
 
                 Dim Photo_img As String = repfond_TMP & "Photo-resize.jpg"
                 Dim Scrap_img As String = repfond_TMP & "Scrap-resize.jpg"
@@ -1211,10 +1184,9 @@ Module ImageMagick
                 Dim Ratio_Fond_png As Double
                 Dim pos_X As Integer
                 Dim pos_Y As Integer
-                Dim converter_function As Double
+                Dim echelle As Double
                 Dim W_Fond_png_resize As Integer
                 Dim H_Fond_png_resize As Integer
-                Dim ratio_image As String
                 Dim ratio_scrap As String
                 Dim size_img As String
                 Dim size_final_W As Integer
@@ -1250,33 +1222,31 @@ Module ImageMagick
                         ratio_scrap = "1.33"
                     End If
 
-                    ratio_image = Replace(calcul_ratio_image(Source_path), ",", ".")
-
                     ' The fitted template's size is read on the next line, so it is made at once.
-                    Dim bb_image As Boolean = b_change_fond_ecran_update
+                    Dim b_update_avant As Boolean = b_change_fond_ecran_update
                     b_change_fond_ecran_update = True
                     Image_resize(Scrap_filtre_Repertoire, desktopW, desktopH, Fond_img)
-                    b_change_fond_ecran_update = bb_image
+                    b_change_fond_ecran_update = b_update_avant
 
                     size_img = Size_Image(Fond_img)
 
-                    Dim L_datas() As String = Split(size_img, "x")
+                    Dim dimensions() As String = Split(size_img, "x")
 
-                    W_Fond_png_resize = L_datas(0)
-                    H_Fond_png_resize = L_datas(1)
+                    W_Fond_png_resize = dimensions(0)
+                    H_Fond_png_resize = dimensions(1)
 
                     'création du fond noir
-                    Call Masque_Noir(L_datas(0), L_datas(1))
+                    Call Masque_Noir(dimensions(0), dimensions(1))
 
 
                     ' calcul de la taille du scrap
                     ' on effectue une multiplication en croix
-                    converter_function = CInt(.Larg) / CInt(L_datas(0))
-                    converter_function = CInt(.Size) / converter_function
+                    echelle = CInt(.Larg) / CInt(dimensions(0))
+                    echelle = CInt(.Size) / echelle
 
                     ' Slot width is Size * resized width / Larg. For example, Larg 2000 fitted to
                     ' 1000 px wide with Size 600 gives 300 px. With ratio 1.5, the height is 200.
-                    size_final_W = converter_function
+                    size_final_W = echelle
                     size_final_H = size_final_W / Val(ratio_scrap)
 
                     Ratio_Fond_png = size_final_W / size_final_H
@@ -1284,19 +1254,19 @@ Module ImageMagick
 
                     size_img = Size_Image(Source_path)
 
-                    L_datas = Split(size_img, "x")
+                    dimensions = Split(size_img, "x")
 
-                    Ratio_Fond = CInt(L_datas(0)) / CInt(L_datas(1))
+                    Ratio_Fond = CInt(dimensions(0)) / CInt(dimensions(1))
 
                     ' This is a cover fit. A photo wider than the slot is scaled to the slot
                     ' height, otherwise to the slot width. -extent then crops centrally so the
                     ' slot is always filled.
                     If Ratio_Fond > Ratio_Fond_png Then
                         H_s_resize = size_final_H
-                        W_s_resize = H_s_resize * CInt(L_datas(0)) / CInt(L_datas(1))
+                        W_s_resize = H_s_resize * CInt(dimensions(0)) / CInt(dimensions(1))
                     Else
                         W_s_resize = size_final_W
-                        H_s_resize = W_s_resize * CInt(L_datas(1)) / CInt(L_datas(0))
+                        H_s_resize = W_s_resize * CInt(dimensions(1)) / CInt(dimensions(0))
                     End If
 
                     image_convert(Chr(34) & Source_path & Chr(34) & " -background None -resize " & W_s_resize & "x" & H_s_resize & " -gravity center -extent " & size_final_W & "x" & size_final_H & " " & Chr(34) & Photo_img & Chr(34))
@@ -1306,15 +1276,15 @@ Module ImageMagick
                     End If
 
                     'calacul de la position de la photo sur le fond
-                    converter_function = CInt(.Larg) / W_Fond_png_resize
+                    echelle = CInt(.Larg) / W_Fond_png_resize
                     ' The slot position scales the same way. For example, X 400 with Larg 2000 on
                     ' a 1000 px template gives +200.
-                    converter_function = CInt(.X) / converter_function
-                    pos_X = converter_function
+                    echelle = CInt(.X) / echelle
+                    pos_X = echelle
 
-                    converter_function = CInt(.Haut) / H_Fond_png_resize
-                    converter_function = CInt(.Y) / converter_function
-                    pos_Y = converter_function
+                    echelle = CInt(.Haut) / H_Fond_png_resize
+                    echelle = CInt(.Y) / echelle
+                    pos_Y = echelle
 
                     ' Offsets of zero or less become +0, so the photo is never placed left of or
                     ' above the mask.
@@ -1339,21 +1309,21 @@ Module ImageMagick
 
                     size_img = Size_Image(Fond_img)
 
-                    L_datas = Split(size_img, "x")
+                    dimensions = Split(size_img, "x")
 
                     Ratio_ecran = desktopW / desktopH
 
-                    Ratio_Fond = CInt(L_datas(0)) / CInt(L_datas(1))
+                    Ratio_Fond = CInt(dimensions(0)) / CInt(dimensions(1))
 
 
                     ' The final size covers the screen. A result wider than the screen is fitted
                     ' to its height, otherwise to its width, so one side may exceed the desktop.
                     If Ratio_Fond > Ratio_ecran Then
                         H_s_resize = desktopH
-                        W_s_resize = H_s_resize * CInt(L_datas(0)) / CInt(L_datas(1))
+                        W_s_resize = H_s_resize * CInt(dimensions(0)) / CInt(dimensions(1))
                     Else
                         W_s_resize = desktopW
-                        H_s_resize = W_s_resize * CInt(L_datas(1)) / CInt(L_datas(0))
+                        H_s_resize = W_s_resize * CInt(dimensions(1)) / CInt(dimensions(0))
                     End If
 
                     Call Redimentionner_Photo(Scrap_img, Destination_path, W_s_resize, H_s_resize)
@@ -1394,14 +1364,14 @@ Module ImageMagick
     ''' </summary>
     Private Function Convert_JPG_PNG(ByVal Source_path As String) As String
         Dim jpg_to_png As String = repfond_TMP & "JPG_to_PNG.png"
-        Dim Photo_img3 As String = repfond_TMP & System.IO.Path.GetFileNameWithoutExtension(Source_path) & ".png"
+        Dim Photo_png As String = repfond_TMP & System.IO.Path.GetFileNameWithoutExtension(Source_path) & ".png"
 
         ' Both run at once, because Wallpaper_Filtre loads the result in-process.
         'transparent
         image_convert_now(Chr(34) & Source_path & Chr(34) & " -fill none -draw " & Chr(34) & "matte 0,0 point" & Chr(34) & " " & Chr(34) & jpg_to_png & Chr(34))
         ' Dividing alpha by 2 makes the overlay about half as opaque.
-        image_convert_now(Chr(34) & jpg_to_png & Chr(34) & " -channel Alpha -evaluate Divide 2 " & Chr(34) & Photo_img3 & Chr(34))
-        Convert_JPG_PNG = Photo_img3
+        image_convert_now(Chr(34) & jpg_to_png & Chr(34) & " -channel Alpha -evaluate Divide 2 " & Chr(34) & Photo_png & Chr(34))
+        Convert_JPG_PNG = Photo_png
     End Function
 
     Public Sub Wallpaper_Filtre(ByVal Source_path As String, ByVal Destination_path As String, ByVal num As Integer)
@@ -1409,23 +1379,8 @@ Module ImageMagick
         Dim H_s_resize As Integer
         Dim W_s_resize As Integer
         Dim Ratio_Fond As Double
-        Dim Image_Fond As String
         Dim Ratio_ecran As Double
-        Dim Ratio_Fond_png As Double
-        Dim Rimage As Double
-        Dim pos_X As Integer
-        Dim pos_Y As Integer
-        Dim converter_function As Double
-        Dim CF_W As Integer
-        Dim CF_H As Integer
-        Dim W_Fond_png_resize As Integer
-        Dim H_Fond_png_resize As Integer
-        Dim ratio_image As String
-        Dim ratio_scrap As String
-        Dim size_final_W As Integer
-        Dim size_final_H As Integer
-        Dim pos_XX As String
-        Dim pos_YY As String
+        Dim size_img As String
         Dim Photo_img As String
         Dim Fond_img As String
         Dim Val_Scrap As Scrap
@@ -1457,23 +1412,23 @@ Module ImageMagick
                         Filtre_Repertoire = Convert_JPG_PNG(Filtre_Repertoire)
                     End If
 
-                    ratio_image = Size_Image(Source_path)
+                    size_img = Size_Image(Source_path)
 
-                    Dim L_datas1() As String = Split(ratio_image, "x")
+                    Dim dimensions() As String = Split(size_img, "x")
 
                     Ratio_ecran = desktopW / desktopH
 
-                    Ratio_Fond = CInt(L_datas1(0)) / CInt(L_datas1(1))
+                    Ratio_Fond = CInt(dimensions(0)) / CInt(dimensions(1))
 
 
                     ' This is the same cover-the-screen fit as the scrap: wider than the screen
                     ' fits to height, otherwise to width.
                     If Ratio_Fond > Ratio_ecran Then
                         H_s_resize = desktopH
-                        W_s_resize = H_s_resize * CInt(L_datas1(0)) / CInt(L_datas1(1))
+                        W_s_resize = H_s_resize * CInt(dimensions(0)) / CInt(dimensions(1))
                     Else
                         W_s_resize = desktopW
-                        H_s_resize = W_s_resize * CInt(L_datas1(1)) / CInt(L_datas1(0))
+                        H_s_resize = W_s_resize * CInt(dimensions(1)) / CInt(dimensions(0))
                     End If
 
                     ' When .filtre is set, the overlay is stretched to the full desktop. Otherwise
@@ -1534,10 +1489,10 @@ Module ImageMagick
                     If Not System.IO.File.Exists(Fond_Calendar) Or Reset_calendar Then
                         ' InitializePictureBox reads this file in-process below, so it is made at
                         ' once.
-                        Dim bb_image As Boolean = b_change_fond_ecran_update
+                        Dim b_update_avant As Boolean = b_change_fond_ecran_update
                         b_change_fond_ecran_update = True
                         Image_resize(Fond_Cal, desktopW, desktopH, Fond_Calendar)
-                        b_change_fond_ecran_update = bb_image
+                        b_change_fond_ecran_update = b_update_avant
                         System.Windows.Forms.Application.DoEvents()
                     End If
                     If Not System.IO.File.Exists(Fond_Calendar2) Or Reset_calendar Then
