@@ -1055,7 +1055,7 @@ Module Module1
         ' Calcul de la position X et Y avec ou sans deuxieme écran
         ' C-Mode normal :  fond écran + photo redimensionner avec position X / Y définit par le choix de l'utilisateur
         ' D-Mode normal : photo redimensioner en pleine écran
-        Dim elem, nb_choix As Integer
+        Dim nb_choix As Integer
         ' 1 = Fond d'ecran choisi seul
         ' 2 = Photo redimensionner souvent avec bordure
         ' 3 = Cadre
@@ -1147,9 +1147,8 @@ Module Module1
 
                 Dim Img_TMP As String = repfond_TMP & "Photo-resize.png"
 
-                Dim Cpt As New Random
                 Dim Masque_W, Masque_H As Integer
-                Dim Rand_choicee As Integer
+                Dim Mode_choisi As Integer
 
                 desktopW = Screen.PrimaryScreen.Bounds.Width
                 desktopH = Screen.PrimaryScreen.Bounds.Height
@@ -1198,16 +1197,16 @@ Module Module1
 
                         ' C1 is passed as True, so mode 1 is always a candidate, but
                         ' Rand_type_wallpaper reaches it only when modes 2 to 6 are all off.
-                        Rand_choicee = Rand_type_wallpaper(Old_Rand_Choice, True, b_Effet, b_Cadre, b_Theme, b_Scrap, b_Filtre)
+                        Mode_choisi = Rand_type_wallpaper(Old_Rand_Choice, True, b_Effet, b_Cadre, b_Theme, b_Scrap, b_Filtre)
 
                     Else
-                        Rand_choicee = Choix_Mode
+                        Mode_choisi = Choix_Mode
                     End If
                     ' Forced modes are stored too, so the next automatic pick avoids the mode just
                     ' used, even if that mode was chosen by hand.
-                    Old_Rand_Choice = Rand_choicee
+                    Old_Rand_Choice = Mode_choisi
 
-                    Select Case Rand_choicee
+                    Select Case Mode_choisi
                         ' Mode Fond d'écran seul
                         Case 1
                             ' Only mode 1 applies the result to the desktop here, through
@@ -1561,7 +1560,7 @@ Module Module1
             If Choix_Filtre > 0 Then
                 ' Image_Fond_Photo reads the size of the effect's result in-process, so the effect
                 ' runs at once.
-                Dim bb_image As Boolean = b_change_fond_ecran_update
+                Dim b_update_avant As Boolean = b_change_fond_ecran_update
                 b_change_fond_ecran_update = True
                 Select Case Choix_Filtre
                     ' Noir et Blanc
@@ -1613,7 +1612,7 @@ Module Module1
                     Case Else
                         Afficher_message("Pas de filtre sélectionné !")
                 End Select
-                b_change_fond_ecran_update = bb_image
+                b_change_fond_ecran_update = b_update_avant
             Else
                 ' With no effect enabled, the resized photo is composed as it is.
                 Img_temp_Filtre = Source_path
@@ -1673,7 +1672,6 @@ Module Module1
         ' changement aléatoire Fond
         Try
             Dim index_Frames As Integer
-            Dim Cpt As New Random
 
             ' index_Cadre 0 means pick a random enabled frame. Any other value is a fixed frame
             ' number, and b_frames_rnd records which case applied.
@@ -1754,7 +1752,6 @@ Module Module1
     Private Sub Appliquer_Theme(ByVal Source_path As String)
         Try
             Dim id_Theme As Integer
-            Dim Cpt As New Random
 
             ' index_Theme 0 means automatic choice through enable_index_Themes; b_themes_rnd
             ' records which case applied.
@@ -2041,8 +2038,8 @@ Module Module1
             If ipath <> Nothing Then
                 ' Works only when the path's root exists, e.g. "D:\Photos\" checks "D:\". No
                 ' folder is created on an absent drive, or for relative paths.
-                Dim Lect As String = IO.Path.GetPathRoot(ipath)
-                If System.IO.Directory.Exists(Lect) Then
+                Dim racine As String = IO.Path.GetPathRoot(ipath)
+                If System.IO.Directory.Exists(racine) Then
                     If System.IO.Directory.Exists(ipath) Then
                     Else
                         Good_DIR(ipath)
@@ -2387,7 +2384,7 @@ Module Module1
     Public Sub Charger_Configuration_Utilisateur()
         ' gere les erreurs
         On Error Resume Next
-        ' Déclaration des variables 6
+        ' Déclaration des variables
 
         Dim xfile As New XMLFile
         xfile.OpenFile(Fich_Config_Utilisateur)
@@ -2854,9 +2851,9 @@ Module Module1
     Public Sub Sauvegarder_Configuration_Wallpapers(ByVal ipath As String)
         Try
             ' créer un objet fichier xml
-            Dim file2 As New XMLFile
-            Dim nom_fich, tmp_fichier As String
-            ' déclaration des variables 6
+            Dim xfile As New XMLFile
+            Dim tmp_fichier As String
+            ' déclaration des variables
             Dim searchOption1 As System.IO.SearchOption
             Dim cpt As Integer
 
@@ -2876,19 +2873,18 @@ Module Module1
                 ' a corriger en fonction du nouveau systeme RND
                 NB_Fonds = 0
                 ' boucle de lecture
-                file2.CreateRoot("xml")
-                file2.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
-                file2.CreateElement("xml", "Info", "Chemin des images", 0)
-                file2.CreateElement("xml", "Chemin", Nothing, 0)
+                xfile.CreateRoot("xml")
+                xfile.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
+                xfile.CreateElement("xml", "Info", "Chemin des images", 0)
+                xfile.CreateElement("xml", "Chemin", Nothing, 0)
 
                 For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
                     ' vérifier si le fichier est une image 
                     If Extention_OK(tmp_fichier) = True Then
                         NB_Fonds += 1
-                        nom_fich = tmp_fichier
                         ' Keys are Img1 to ImgN in the order GetFiles returns the files.
                         ' s_wallpaper_index refers to these numbers.
-                        file2.CreateElement("xml/Chemin", "Img" & NB_Fonds, nom_fich, 0)
+                        xfile.CreateElement("xml/Chemin", "Img" & NB_Fonds, tmp_fichier, 0)
                     End If
                     cpt = cpt + 1
                     If cpt > 250 Then
@@ -2901,14 +2897,14 @@ Module Module1
                 End If
 
                 ' rajouter l'attribut NB_Fonds = NB_Fonds
-                file2.CreateAttribute("xml/Chemin", "nb", NB_Fonds, 0)
+                xfile.CreateAttribute("xml/Chemin", "nb", NB_Fonds, 0)
 
                 ' chargement du fichier xml
-                file2.SaveFile(Fich_Config_Wallpaper)
+                xfile.SaveFile(Fich_Config_Wallpaper)
                 ' fermeture du fichier xml
-                file2.CloseFile()
+                xfile.CloseFile()
                 ' Vidage de l'objet.
-                file2 = Nothing
+                xfile = Nothing
 
                 ' The order matters: the shuffle needs the new NB_Fonds, the index file needs the
                 ' shuffle, and the reload opens both files again.
@@ -2925,15 +2921,15 @@ Module Module1
 
     Public Sub Ecrire_NEW_Aleatoire_wallpapers()
         Try
-            Dim file3 As New XMLFile
+            Dim xfile As New XMLFile
             Dim i, cpt As Integer
-            ' déclaration des variables 6
+            ' déclaration des variables
 
             ' boucle de lecture
-            file3.CreateRoot("xml")
-            file3.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
-            file3.CreateElement("xml", "Info", "Random Index", 0)
-            file3.CreateElement("xml", "RND", Nothing, 0)
+            xfile.CreateRoot("xml")
+            xfile.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
+            xfile.CreateElement("xml", "Info", "Random Index", 0)
+            xfile.CreateElement("xml", "RND", Nothing, 0)
             For i = 1 To t_wallpaper_max
                 cpt = cpt + 1
                 If cpt > 250 Then
@@ -2942,14 +2938,14 @@ Module Module1
                 End If
                 ' Keys are TAB plus five digits, e.g. i = 42 gives TAB00042. Rand_wallpapers
                 ' builds the same key to read them back.
-                file3.CreateElement("xml/RND", "TAB" & Format(i, "00000"), t_wallpaper_rnd(i), 0)
+                xfile.CreateElement("xml/RND", "TAB" & Format(i, "00000"), t_wallpaper_rnd(i), 0)
             Next
             ' chargement du fichier xml
-            file3.SaveFile(Fich_Config_Wallpaper_index)
+            xfile.SaveFile(Fich_Config_Wallpaper_index)
             ' fermeture du fichier xml
-            file3.CloseFile()
+            xfile.CloseFile()
             ' Vidage de l'objet.
-            file3 = Nothing
+            xfile = Nothing
         Catch ex As Exception
             Afficher_message(ex.ToString)
         End Try
@@ -3035,9 +3031,9 @@ Module Module1
     Public Sub Sauvegarder_Configuration_Images(ByVal ipath As String, ByVal b_progression As Boolean)
         Try
             ' créer un objet fichier xml
-            Dim file2 As New XMLFile
-            Dim nom_fich, tmp_fichier As String
-            ' déclaration des variables 6
+            Dim xfile As New XMLFile
+            Dim tmp_fichier As String
+            ' déclaration des variables
 
             Dim searchOption1 As System.IO.SearchOption
             Dim cpt As Integer
@@ -3079,22 +3075,21 @@ Module Module1
                 End If
 
                 ' boucle de lecture
-                file2.CreateRoot("xml")
-                file2.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
-                file2.CreateElement("xml", "Info", "Chemin des images", 0)
-                file2.CreateElement("xml", "Chemin", Nothing, 0)
+                xfile.CreateRoot("xml")
+                xfile.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
+                xfile.CreateElement("xml", "Info", "Chemin des images", 0)
+                xfile.CreateElement("xml", "Chemin", Nothing, 0)
                 For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
                     ' vérifier si le fichier est une image 
                     If Extention_OK(tmp_fichier) = True Then
                         ' nb_images restarts from 0 and grows during the scan. The DoEvents calls
                         ' below let other handlers run while it is only partly counted.
                         nb_images = (nb_images + 1)
-                        nom_fich = tmp_fichier
-                        file2.CreateElement("xml/Chemin", "Img" & nb_images, nom_fich, 0)
-                        If nom_fich.Length > 60 Then
-                            Form4.Label_MAJ_SRC.Text = ".." & Strings.Right(nom_fich, 60)
+                        xfile.CreateElement("xml/Chemin", "Img" & nb_images, tmp_fichier, 0)
+                        If tmp_fichier.Length > 60 Then
+                            Form4.Label_MAJ_SRC.Text = ".." & Strings.Right(tmp_fichier, 60)
                         Else
-                            Form4.Label_MAJ_SRC.Text = nom_fich
+                            Form4.Label_MAJ_SRC.Text = tmp_fichier
 
                         End If
                     End If
@@ -3121,14 +3116,14 @@ Module Module1
 
 
                 ' rajouter l'attribut NB_Fonds = NB_Fonds
-                file2.CreateAttribute("xml/Chemin", "nb", nb_images, 0)
+                xfile.CreateAttribute("xml/Chemin", "nb", nb_images, 0)
 
                 ' chargement du fichier xml
-                file2.SaveFile(Fich_Config_Images)
+                xfile.SaveFile(Fich_Config_Images)
                 ' fermeture du fichier xml
-                file2.CloseFile()
+                xfile.CloseFile()
                 ' Vidage de l'objet.
-                file2 = Nothing
+                xfile = Nothing
                 If b_progression = True Then
                     Form4.ProgressBar1.Value = 96
                     Application.DoEvents()
@@ -3166,14 +3161,14 @@ Module Module1
 
     Public Sub Ecrire_NEW_Aleatoire_images()
         Try
-            Dim file3 As New XMLFile
+            Dim xfile As New XMLFile
             Dim i, cpt As Integer
 
             ' boucle de lecture
-            file3.CreateRoot("xml")
-            file3.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
-            file3.CreateElement("xml", "Info", "Random Index", 0)
-            file3.CreateElement("xml", "RND", Nothing, 0)
+            xfile.CreateRoot("xml")
+            xfile.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
+            xfile.CreateElement("xml", "Info", "Random Index", 0)
+            xfile.CreateElement("xml", "RND", Nothing, 0)
 
             For i = 1 To t_image_max
                 cpt = cpt + 1
@@ -3182,14 +3177,14 @@ Module Module1
                     Application.DoEvents()
                 End If
                 ' Same five-digit TAB key format that Rand_images reads.
-                file3.CreateElement("xml/RND", "TAB" & Format(i, "00000"), t_image_rnd(i), 0)
+                xfile.CreateElement("xml/RND", "TAB" & Format(i, "00000"), t_image_rnd(i), 0)
             Next
             ' chargement du fichier xml
-            file3.SaveFile(Fich_Config_Images_index)
+            xfile.SaveFile(Fich_Config_Images_index)
             ' fermeture du fichier xml
-            file3.CloseFile()
+            xfile.CloseFile()
             ' Vidage de l'objet.
-            file3 = Nothing
+            xfile = Nothing
         Catch ex As Exception
             Afficher_message(ex.Message)
         End Try
@@ -3230,7 +3225,7 @@ Module Module1
     End Sub
 
     Private Sub scan_fichier_Archive(ByVal ipath As String, ByVal ext As String)
-        ' Déclaration des variables 6
+        ' Déclaration des variables
         Dim tmp_fichier As String
         Dim searchOption1 As System.IO.SearchOption
 
@@ -3262,7 +3257,7 @@ Module Module1
     ''' first.
     ''' </summary>
     Private Sub scan_fichier_fond(ByVal ipath As String, ByVal ext As String)
-        ' Déclaration des variables 6
+        ' Déclaration des variables
         Dim tmp_fichier As String
         Dim searchOption1 As System.IO.SearchOption
         Dim cpt As Integer
@@ -3361,25 +3356,25 @@ Module Module1
     ' Ajouter correction bug zapPhoto 
     Public Sub Charger_Effets_XML(ByVal ipath As String)
         Dim cpt, index_nb As Integer
-        Dim file1 As New XMLFile
+        Dim xfile As New XMLFile
 
         Try
             ' check if the file exists
             If System.IO.File.Exists(ipath) Then
 
-                file1.OpenFile(ipath)
-                index_nb = file1.GetElementValue("xml/config", "nb", 0)
+                xfile.OpenFile(ipath)
+                index_nb = xfile.GetElementValue("xml/config", "nb", 0)
                 For cpt = 1 To index_nb
                     ' Only the enable flags are read, from xml/filters/f1 onward. Effets must
                     ' already hold at least index_nb + 1 entries.
-                    Effets(cpt).enable = file1.GetAttribute("xml/filters/f" & cpt, "enable", 0)
+                    Effets(cpt).enable = xfile.GetAttribute("xml/filters/f" & cpt, "enable", 0)
                 Next
-                file1.CloseFile()
-                file1 = Nothing
+                xfile.CloseFile()
+                xfile = Nothing
             End If
         Catch ex As Exception
-            file1.CloseFile()
-            file1 = Nothing
+            xfile.CloseFile()
+            xfile = Nothing
             Afficher_message(ex.Message)
         End Try
     End Sub
@@ -3456,8 +3451,8 @@ Module Module1
     ''' created with E = True and C = 0.
     ''' </summary>
     Private Sub scan_fichier_Frame(ByVal ipath As String, ByVal ext As String, ByVal t As String)
-        ' Déclaration des variables 6
-        Dim tmp_nom, tmp_ini, tmp_fichier As String
+        ' Déclaration des variables
+        Dim tmp_ini, tmp_fichier As String
         Dim searchOption1 As System.IO.SearchOption
         Try
             ' Chemin du repertoire de chargement du fond
@@ -3468,7 +3463,6 @@ Module Module1
                     If Extention_OK_FRAME(tmp_fichier) = True Then
                         NB_Frames += 1
                         ReDim Preserve Frames(NB_Frames)
-                        tmp_nom = tmp_fichier
                         tmp_ini = IO.Path.GetDirectoryName(tmp_fichier) & "\" & IO.Path.GetFileNameWithoutExtension(tmp_fichier) & ".ini"
                         If System.IO.File.Exists(tmp_ini) Then
                             Frames(NB_Frames).enable = ModINI.lireINI(tmp_ini, "Frame", "E")
@@ -3569,7 +3563,7 @@ Module Module1
     ''' extension.
     ''' </summary>
     Private Sub scan_fichier_Theme(ByVal ipath As String, ByVal ext As String, ByVal t As String)
-        ' Déclaration des variables 6
+        ' Déclaration des variables
         Dim tmp_ini, tmp_fichier As String
         Dim searchOption1 As System.IO.SearchOption
         Try
@@ -3733,7 +3727,7 @@ Module Module1
     ''' defaults.
     ''' </summary>
     Private Sub scan_fichier_scrapbooking(ByVal ipath As String, ByVal ext As String, ByVal t As String)
-        ' Déclaration des variables 6
+        ' Déclaration des variables
         Dim tmp_ini, tmp_fichier, tmp_Nom_Scrap As String
         ' Format image
         Dim tmp_Larg, tmp_Haut, tmp_Size_Scrap, tmp_taille, tmp_Ratio As String
@@ -3864,7 +3858,7 @@ Module Module1
     ''' caller checks that ipath exists.
     ''' </summary>
     Private Sub scan_fichier_scrapbooking_filtre(ByVal ipath As String, ByVal ext As String, ByVal t As String)
-        ' Déclaration des variables 6
+        ' Déclaration des variables
         Dim tmp_ini, tmp_fichier, tmp_Nom_Scrap As String
 
         Dim searchOption1 As System.IO.SearchOption
@@ -3972,7 +3966,7 @@ Module Module1
     Private Sub Generer_tableau_Aleatoire_wallpaper(ByVal nb As Integer)
         Try
             Dim rand As New Random
-            Dim i, j, t, taille, elem, Ancien_Element As Integer
+            Dim i, j, taille, elem As Integer
             Dim Element() As Integer
             t_wallpaper_max = nb
             ReDim Element(nb)
@@ -3983,8 +3977,7 @@ Module Module1
             taille = nb
             For i = 1 To nb
                 elem = rand.Next(1, taille + 1)
-                Ancien_Element = Element(elem)
-                t_wallpaper_rnd(i) = Ancien_Element
+                t_wallpaper_rnd(i) = Element(elem)
                 For j = elem To taille - 1
                     Element(j) = Element(j + 1)
                 Next
@@ -4004,7 +3997,7 @@ Module Module1
     Private Sub Generer_tableau_Aleatoire_image(ByVal nb As Integer)
         Try
             Dim rand As New Random
-            Dim i, j, t, taille, elem, Ancien_Element As Integer
+            Dim i, j, taille, elem As Integer
             Dim Element() As Integer
 
             t_image_max = nb
@@ -4016,8 +4009,7 @@ Module Module1
             taille = nb
             For i = 1 To nb
                 elem = rand.Next(1, taille + 1)
-                Ancien_Element = Element(elem)
-                t_image_rnd(i) = Ancien_Element
+                t_image_rnd(i) = Element(elem)
                 For j = elem To taille - 1
                     Element(j) = Element(j + 1)
                 Next
@@ -4033,7 +4025,7 @@ Module Module1
     Private Sub Generer_tableau_Aleatoire_Frames()
         Try
             Dim rand As New Random
-            Dim i, j, t, taille, elem, Ancien_Element As Integer
+            Dim i, j, taille, elem As Integer
             Dim Element() As Integer
             Dim Element_Rnd() As Integer
 
@@ -4051,15 +4043,14 @@ Module Module1
             taille = NB_Frames
             For i = 1 To NB_Frames
                 elem = rand.Next(1, taille + 1)
-                Ancien_Element = Element(elem)
-                Element_Rnd(i) = Ancien_Element
+                Element_Rnd(i) = Element(elem)
                 For j = elem To taille - 1
                     Element(j) = Element(j + 1)
                 Next
                 taille = taille - 1
                 ReDim Preserve Element(taille)
             Next
-            ' remplissage de Random_choix_rnd avec Random_choix
+            ' remplissage de Frames_rnd avec Frames
             ReDim Frames_rnd(NB_Frames)
             For i = 1 To NB_Frames
                 ' renommage de frames avec le numero aléatoire.
@@ -4072,7 +4063,7 @@ Module Module1
     Private Sub Generer_tableau_Aleatoire_Themes()
         Try
             Dim rand As New Random
-            Dim i, j, t, taille, elem, Ancien_Element As Integer
+            Dim i, j, taille, elem As Integer
             Dim Element() As Integer
             Dim Element_Rnd() As Integer
 
@@ -4089,15 +4080,14 @@ Module Module1
             taille = NB_Themes
             For i = 1 To NB_Themes
                 elem = rand.Next(1, taille + 1)
-                Ancien_Element = Element(elem)
-                Element_Rnd(i) = Ancien_Element
+                Element_Rnd(i) = Element(elem)
                 For j = elem To taille - 1
                     Element(j) = Element(j + 1)
                 Next
                 taille = taille - 1
                 ReDim Preserve Element(taille)
             Next
-            ' remplissage de Random_choix_rnd avec Random_choix
+            ' remplissage de Themes_rnd avec Themes
             ReDim Themes_rnd(NB_Themes)
             For i = 1 To NB_Themes
                 ' renommage de frames avec le numero aléatoire.
@@ -4111,7 +4101,7 @@ Module Module1
     Private Sub Generer_tableau_Aleatoire_Scrap()
         Try
             Dim rand As New Random
-            Dim i, j, t, taille, elem, Ancien_Element As Integer
+            Dim i, j, taille, elem As Integer
             Dim Element() As Integer
             Dim Element_Rnd() As Integer
 
@@ -4127,15 +4117,14 @@ Module Module1
             taille = NB_Scrap
             For i = 1 To NB_Scrap
                 elem = rand.Next(1, taille + 1)
-                Ancien_Element = Element(elem)
-                Element_Rnd(i) = Ancien_Element
+                Element_Rnd(i) = Element(elem)
                 For j = elem To taille - 1
                     Element(j) = Element(j + 1)
                 Next
                 taille = taille - 1
                 ReDim Preserve Element(taille)
             Next
-            ' remplissage de Random_choix_rnd avec Random_choix
+            ' remplissage de Scraps_rnd avec Scraps
             ReDim Scraps_rnd(NB_Scrap)
             For i = 1 To NB_Scrap
                 ' renommage de frames avec le numero aléatoire.
@@ -4149,7 +4138,7 @@ Module Module1
     Private Sub Generer_tableau_Aleatoire_Scrap_filtres()
         Try
             Dim rand As New Random
-            Dim i, j, t, taille, elem, Ancien_Element As Integer
+            Dim i, j, taille, elem As Integer
             Dim Element() As Integer
             Dim Element_Rnd() As Integer
 
@@ -4165,15 +4154,14 @@ Module Module1
             taille = NB_Scrap_filtres
             For i = 1 To NB_Scrap_filtres
                 elem = rand.Next(1, taille + 1)
-                Ancien_Element = Element(elem)
-                Element_Rnd(i) = Ancien_Element
+                Element_Rnd(i) = Element(elem)
                 For j = elem To taille - 1
                     Element(j) = Element(j + 1)
                 Next
                 taille = taille - 1
                 ReDim Preserve Element(taille)
             Next
-            ' remplissage de Random_choix_rnd avec Random_choix
+            ' remplissage de Scraps_filtres_rnd avec Scraps_filtres
             ReDim Scraps_filtres_rnd(NB_Scrap_filtres)
             For i = 1 To NB_Scrap_filtres
                 ' renommage de frames avec le numero aléatoire.
@@ -4337,7 +4325,7 @@ Module Module1
     ''' Gives "True" or "False", the form stored in the user config.
     ''' </summary>
     Public Function BooleantoString(ByVal b As Boolean) As String
-        Return CBool(b).ToString
+        Return b.ToString
     End Function
 #End Region
 
