@@ -3,9 +3,7 @@ Public Class Form3
     Private Declare Auto Function GetTickCount Lib "kernel32" () As Long
 
     Private Function GetOSLanguage() As String
-        Dim language As String = ""
-        language = System.Globalization.CultureInfo.InstalledUICulture.IetfLanguageTag
-        Return language
+        Return System.Globalization.CultureInfo.InstalledUICulture.IetfLanguageTag
     End Function
     'Lancement du programme
     Private Sub Form3_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
@@ -84,11 +82,9 @@ Public Class Form3
                 change_now()
 
             Else
-                Dim month As Integer
-                month = OLD_Month
                 ' When the saved month differs from today's, the calendar is reset and a new
                 ' wallpaper is built. Otherwise the previous wallpaper file is put back unchanged.
-                If month <> Date.Today.Month Then
+                If OLD_Month <> Date.Today.Month Then
                     Reset_calendar = True
                     OLD_Month = Date.Today.Month
                     change_now()
@@ -174,12 +170,12 @@ Public Class Form3
             If b_Wallpaper_DEF Then
                 Dim os As String
                 os = OsName.GetOSName()
-                If os = CStr(9) Then
+                If os = "9" Then
                     SetWallpaper_DEF(WallpapersFolder_DEF & "win7.jpg")
-                ElseIf os = CStr(8) Then
+                ElseIf os = "8" Then
                     SetWallpaper_DEF(WallpapersFolder_DEF & "win8.jpg")
 
-                ElseIf os = CStr(6) Then
+                ElseIf os = "6" Then
                     SetWallpaper_DEF(WallpapersFolder_DEF & "xp.jpg")
                 Else
                     SetWallpaper_DEF(exedir & "App\Magick.jpg")
@@ -303,7 +299,7 @@ Public Class Form3
     Dim i_time As Integer
     Dim i_heure As String
     Dim jouer_son As Boolean
-    Dim retval As Integer
+    Dim secondes_etape As Integer
     Dim nb_total_change As Integer
 
     Private Sub tmTime_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmTime.Tick
@@ -391,9 +387,9 @@ Public Class Form3
                             t_change_sec = ((t_change * 60) / 10)
                         End If
 
-                        ' Starting retval at the step interval makes the first step run on the
-                        ' very next tick instead of waiting a full interval.
-                        retval = t_change_sec
+                        ' Starting secondes_etape at the step interval makes the first step run on
+                        ' the very next tick instead of waiting a full interval.
+                        secondes_etape = t_change_sec
                         ' Right after queuing, nb_change_fond_ecran still equals nb_total_change,
                         ' so the tooltip reads 0 out of the total.
                         ntInc.Text = "ZapWallPaper Magick (" & nb_total_change - nb_change_fond_ecran & "/" & nb_total_change & ")"
@@ -403,11 +399,12 @@ Public Class Form3
 
                 If b_Action_wallpaper Then
 
-                    ' tmTime ticks every 1000 ms, so retval counts seconds since the last step.
-                    retval = retval + 1
-                    If retval > t_change_sec Then
+                    ' tmTime ticks every 1000 ms, so secondes_etape counts seconds since the last
+                    ' step.
+                    secondes_etape = secondes_etape + 1
+                    If secondes_etape > t_change_sec Then
                         ntInc.Icon = My.Resources.BE_SCREEN_ENCOURS
-                        retval = 0
+                        secondes_etape = 0
 
                         ImageMagick.exec_prog()
                         ' Once no steps remain, the minute countdown restarts from t_change and
