@@ -515,7 +515,6 @@ Partial Public Class Form2
     ''' first thumbnail.
     ''' </summary>
     Private Sub Selection_repertoire_fonds()
-        Dim Retour_booléen As System.Windows.Forms.DialogResult
 
         With Dia
             .Description = Lang_Form2(35)
@@ -525,8 +524,7 @@ Partial Public Class Form2
             .SelectedPath = WallpapersFolder
         End With
 
-        Retour_booléen = Dia.ShowDialog()
-        If Retour_booléen = DialogResult.OK Then
+        If Dia.ShowDialog() = DialogResult.OK Then
 
             ' The form stays hidden while the folder is saved and scanned, and comes back
             ' afterwards.

@@ -300,10 +300,10 @@ Partial Public Class Form2
             Else
                 s_wallpaper = ""
                 s_wallpaper_index = 0
-                Dim r_image As String = exedir & "App\" & "random.jpg"
-                If File.Exists(r_image) Then
+                Dim image_random As String = exedir & "App\" & "random.jpg"
+                If File.Exists(image_random) Then
                     ancienne = PB_WallPaper.Image
-                    PB_WallPaper.Image = Image.FromFile(r_image)
+                    PB_WallPaper.Image = Image.FromFile(image_random)
 
                 End If
             End If
@@ -332,10 +332,10 @@ Partial Public Class Form2
                 End If
 
             Else
-                Dim r_image As String = exedir & "App\" & "random.jpg"
-                If File.Exists(r_image) Then
+                Dim image_random As String = exedir & "App\" & "random.jpg"
+                If File.Exists(image_random) Then
                     ancienne = PB_Photo.Image
-                    PB_Photo.Image = Image.FromFile(r_image)
+                    PB_Photo.Image = Image.FromFile(image_random)
                 End If
             End If
             If ancienne IsNot Nothing Then ancienne.Dispose()
@@ -355,7 +355,7 @@ Partial Public Class Form2
             If index > 0 Then
                 ' Repertorie and Fichier are joined with no separator, so Repertorie must end with
                 ' a backslash.
-                image_frame = [Frames](index).Repertorie & [Frames](index).Fichier
+                image_frame = Frames(index).Repertorie & Frames(index).Fichier
             End If
             If File.Exists(image_frame) Then
                 PB_Frame.Image = Image.FromFile(image_frame)
@@ -381,7 +381,7 @@ Partial Public Class Form2
 
                 ' Each theme's preview is the file screen.jpg in its Repertoire, which must end
                 ' with a separator.
-                image_theme = [Themes](index).Repertoire & "screen.jpg"
+                image_theme = Themes(index).Repertoire & "screen.jpg"
                 If File.Exists(image_theme) Then
                     ' The preview is copied out of the stream, which is then closed even when the
                     ' file cannot be decoded, so screen.jpg stays free to be rewritten.
@@ -412,7 +412,7 @@ Partial Public Class Form2
             If index > 0 Then
                 ' Repertoire and Fichier are joined directly, so Repertoire must end with a
                 ' separator.
-                image_Scrap = [Scraps](index).Repertoire & [Scraps](index).Fichier
+                image_Scrap = Scraps(index).Repertoire & Scraps(index).Fichier
             End If
             If File.Exists(image_Scrap) Then
                 PB_Scrap.Image = Image.FromFile(image_Scrap)
@@ -462,15 +462,15 @@ Partial Public Class Form2
     ''' at index 1 or above.
     ''' </summary>
     Private Sub Update_Effets(index As Integer)
-        Dim b As Boolean
+        Dim b_visible As Boolean
         If index > 0 Then
-            b = True
-            chk_Effet_enable.Checked = [Effets](index).enable
+            b_visible = True
+            chk_Effet_enable.Checked = Effets(index).enable
         Else
-            b = False
+            b_visible = False
             chk_Effet_enable.Checked = False
         End If
-        chk_Effet_enable.Visible = b
+        chk_Effet_enable.Visible = b_visible
     End Sub
 
     Private Sub cmbFiltre_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbEffets.SelectedIndexChanged
@@ -479,18 +479,18 @@ Partial Public Class Form2
     End Sub
 
     Private Sub Update_Frame(index As Integer)
-        Dim b As Boolean
+        Dim b_visible As Boolean
         If index > 0 Then
-            b = True
+            b_visible = True
 
             Afficher_Miniature_Frame(index)
             Afficher_Paramètres_Frame(index)
 
-            chk_frame_enable.Checked = [Frames](index).enable
+            chk_frame_enable.Checked = Frames(index).enable
             ' The random option can be chosen only when the combined entry (index 0) is selected.
             chk_Frame_rnd.Enabled = False
         Else
-            b = False
+            b_visible = False
             Afficher_Miniature_Frame(0)
             Afficher_Paramètres_Frame(0)
 
@@ -498,11 +498,11 @@ Partial Public Class Form2
             chk_Frame_rnd.Enabled = True
         End If
 
-        lbl_frame_name.Visible = b
-        txt_frame_name.Visible = b
-        lbl_Frame_Frame.Visible = b
-        txt_frame_frame.Visible = b
-        chk_frame_enable.Visible = b
+        lbl_frame_name.Visible = b_visible
+        txt_frame_name.Visible = b_visible
+        lbl_Frame_Frame.Visible = b_visible
+        txt_frame_frame.Visible = b_visible
+        chk_frame_enable.Visible = b_visible
     End Sub
 
 
@@ -512,41 +512,41 @@ Partial Public Class Form2
     End Sub
 
     Private Sub Update_Theme(index As Integer)
-        Dim b As Boolean
+        Dim b_visible As Boolean
         If index > 0 Then
-            b = True
+            b_visible = True
             Afficher_Miniature_Theme(index)
             Afficher_Paramètres_Theme(index)
 
-            chk_Theme_enable.Checked = [Themes](index).enable
+            chk_Theme_enable.Checked = Themes(index).enable
             chk_Theme_rnd.Enabled = False
         Else
             ' Unlike the other Update_* methods, the theme parameter fields are not reset here.
             ' They are only hidden.
-            b = False
+            b_visible = False
             Afficher_Miniature_Theme(0)
             chk_Theme_enable.Checked = False
             chk_Theme_rnd.Enabled = True
         End If
 
 
-        lbl_Theme_Name.Visible = b
-        txt_theme_name.Visible = b
-        lbl_Theme_Frame.Visible = b
-        txt_Theme_Frame.Visible = b
-        lbl_Theme_Img1.Visible = b
-        txt_theme_img1_x.Visible = b
-        txt_theme_img1_y.Visible = b
-        txt_theme_img1_p.Visible = b
-        lbl_Theme_Img2.Visible = b
-        txt_theme_img2_x.Visible = b
-        txt_theme_img2_y.Visible = b
-        txt_theme_img2_p.Visible = b
-        lbl_Theme_Img3.Visible = b
-        txt_theme_img3_x.Visible = b
-        txt_theme_img3_y.Visible = b
-        txt_theme_img3_p.Visible = b
-        chk_Theme_enable.Visible = b
+        lbl_Theme_Name.Visible = b_visible
+        txt_theme_name.Visible = b_visible
+        lbl_Theme_Frame.Visible = b_visible
+        txt_Theme_Frame.Visible = b_visible
+        lbl_Theme_Img1.Visible = b_visible
+        txt_theme_img1_x.Visible = b_visible
+        txt_theme_img1_y.Visible = b_visible
+        txt_theme_img1_p.Visible = b_visible
+        lbl_Theme_Img2.Visible = b_visible
+        txt_theme_img2_x.Visible = b_visible
+        txt_theme_img2_y.Visible = b_visible
+        txt_theme_img2_p.Visible = b_visible
+        lbl_Theme_Img3.Visible = b_visible
+        txt_theme_img3_x.Visible = b_visible
+        txt_theme_img3_y.Visible = b_visible
+        txt_theme_img3_p.Visible = b_visible
+        chk_Theme_enable.Visible = b_visible
     End Sub
 
 
@@ -556,38 +556,38 @@ Partial Public Class Form2
     End Sub
 
     Private Sub Update_Scrap(index As Integer)
-        Dim b As Boolean
+        Dim b_visible As Boolean
         If index > 0 Then
-            b = True
+            b_visible = True
 
             Afficher_Miniature_Scrap(index)
             Afficher_Paramètres_Scrap(index)
-            chk_Scrapbooking_enable.Checked = [Scraps](index).enable
+            chk_Scrapbooking_enable.Checked = Scraps(index).enable
 
             Me.chk_Scrap_rnd.Enabled = False
         Else
-            b = False
+            b_visible = False
             Afficher_Miniature_Scrap(0)
             Afficher_Paramètres_Scrap(0)
             chk_Scrapbooking_enable.Checked = False
             chk_Scrap_rnd.Enabled = True
         End If
 
-        lbl_Scrap_Name.Visible = b
-        txt_Scrapbooking_Name.Visible = b
-        lbl_Scrap_W.Visible = b
-        txt_Scrapbooking_W.Visible = b
-        lbl_Scrap_H.Visible = b
-        txt_Scrapbooking_H.Visible = b
-        lbl_Scrap_Size.Visible = b
-        txt_Scrapbooking_Size.Visible = b
-        lbl_Scrap_ratio.Visible = b
-        txt_Scrapbooking_Ratio.Visible = b
-        lbl_Scrap_X.Visible = b
-        txt_Scrapbooking_X.Visible = b
-        lbl_Scrap_Y.Visible = b
-        txt_Scrapbooking_Y.Visible = b
-        chk_Scrapbooking_enable.Visible = b
+        lbl_Scrap_Name.Visible = b_visible
+        txt_Scrapbooking_Name.Visible = b_visible
+        lbl_Scrap_W.Visible = b_visible
+        txt_Scrapbooking_W.Visible = b_visible
+        lbl_Scrap_H.Visible = b_visible
+        txt_Scrapbooking_H.Visible = b_visible
+        lbl_Scrap_Size.Visible = b_visible
+        txt_Scrapbooking_Size.Visible = b_visible
+        lbl_Scrap_ratio.Visible = b_visible
+        txt_Scrapbooking_Ratio.Visible = b_visible
+        lbl_Scrap_X.Visible = b_visible
+        txt_Scrapbooking_X.Visible = b_visible
+        lbl_Scrap_Y.Visible = b_visible
+        txt_Scrapbooking_Y.Visible = b_visible
+        chk_Scrapbooking_enable.Visible = b_visible
 
     End Sub
 
@@ -600,18 +600,18 @@ Partial Public Class Form2
 
     Private Sub Update_Filtre(index As Integer)
 
-        Dim b As Boolean
+        Dim b_visible As Boolean
         If index > 0 Then
-            b = True
+            b_visible = True
             Afficher_Miniature_Filtre(index)
             Afficher_Paramètres_Filtre(index)
 
-            chk_Filter_enable.Checked = [Scraps_filtres](index).enable
-            chk_Mode_Filtre.Checked = [Scraps_filtres](index).filtre
+            chk_Filter_enable.Checked = Scraps_filtres(index).enable
+            chk_Mode_Filtre.Checked = Scraps_filtres(index).filtre
             chk_Filter_rnd.Enabled = False
 
         Else
-            b = False
+            b_visible = False
             Afficher_Miniature_Filtre(0)
             Afficher_Paramètres_Filtre(0)
             chk_Filter_enable.Checked = False
@@ -620,10 +620,10 @@ Partial Public Class Form2
             chk_Filter_rnd.Enabled = True
         End If
 
-        chk_Filter_enable.Visible = b
-        chk_Mode_Filtre.Visible = b
-        lbl_Filter_Name.Visible = b
-        txt_Filter_Name.Visible = b
+        chk_Filter_enable.Visible = b_visible
+        chk_Mode_Filtre.Visible = b_visible
+        lbl_Filter_Name.Visible = b_visible
+        txt_Filter_Name.Visible = b_visible
 
     End Sub
 
@@ -663,9 +663,9 @@ Partial Public Class Form2
         ' range therefore leaves the affected fields unchanged instead of raising.
         On Error Resume Next
         If index > 0 Then
-            txt_frame_name.Text = [Frames](index).Nom
-            txt_frame_frame.Text = [Frames](index).C
-            chk_frame_enable.Checked = [Frames](index).enable
+            txt_frame_name.Text = Frames(index).Nom
+            txt_frame_frame.Text = Frames(index).C
+            chk_frame_enable.Checked = Frames(index).enable
 
         Else
             txt_frame_name.Text = ""
@@ -679,20 +679,20 @@ Partial Public Class Form2
         On Error Resume Next
         If index > 0 Then
 
-            txt_theme_name.Text = [Themes](index).Nom
-            txt_Theme_Frame.Text = [Themes](index).Cadre
+            txt_theme_name.Text = Themes(index).Nom
+            txt_Theme_Frame.Text = Themes(index).Cadre
 
-            txt_theme_img1_x.Text = [Themes](index).Img1_X
-            txt_theme_img1_y.Text = [Themes](index).Img1_Y
-            txt_theme_img1_p.Text = [Themes](index).P1
+            txt_theme_img1_x.Text = Themes(index).Img1_X
+            txt_theme_img1_y.Text = Themes(index).Img1_Y
+            txt_theme_img1_p.Text = Themes(index).P1
 
-            txt_theme_img2_x.Text = [Themes](index).Img2_X
-            txt_theme_img2_y.Text = [Themes](index).Img2_Y
-            txt_theme_img2_p.Text = [Themes](index).P2
+            txt_theme_img2_x.Text = Themes(index).Img2_X
+            txt_theme_img2_y.Text = Themes(index).Img2_Y
+            txt_theme_img2_p.Text = Themes(index).P2
 
-            txt_theme_img3_x.Text = [Themes](index).Img3_X
-            txt_theme_img3_y.Text = [Themes](index).Img3_Y
-            txt_theme_img3_p.Text = [Themes](index).P3
+            txt_theme_img3_x.Text = Themes(index).Img3_X
+            txt_theme_img3_y.Text = Themes(index).Img3_Y
+            txt_theme_img3_p.Text = Themes(index).P3
         Else
             txt_theme_name.Text = ""
             txt_Theme_Frame.Text = ""
@@ -713,14 +713,14 @@ Partial Public Class Form2
         On Error Resume Next
         If index > 0 Then
 
-            chk_Scrapbooking_enable.Checked = [Scraps](index).enable
-            txt_Scrapbooking_Name.Text = [Scraps](index).Nom
-            txt_Scrapbooking_W.Text = [Scraps](index).Larg
-            txt_Scrapbooking_H.Text = [Scraps](index).Haut
-            txt_Scrapbooking_Size.Text = [Scraps](index).Size
-            txt_Scrapbooking_Ratio.Text = [Scraps](index).Ratio
-            txt_Scrapbooking_X.Text = [Scraps](index).X
-            txt_Scrapbooking_Y.Text = [Scraps](index).Y
+            chk_Scrapbooking_enable.Checked = Scraps(index).enable
+            txt_Scrapbooking_Name.Text = Scraps(index).Nom
+            txt_Scrapbooking_W.Text = Scraps(index).Larg
+            txt_Scrapbooking_H.Text = Scraps(index).Haut
+            txt_Scrapbooking_Size.Text = Scraps(index).Size
+            txt_Scrapbooking_Ratio.Text = Scraps(index).Ratio
+            txt_Scrapbooking_X.Text = Scraps(index).X
+            txt_Scrapbooking_Y.Text = Scraps(index).Y
         Else
             chk_Scrapbooking_enable.Checked = False
             txt_Scrapbooking_Name.Text = "Name"
@@ -738,15 +738,15 @@ Partial Public Class Form2
         On Error Resume Next
         If index > 0 Then
 
-            chk_Filter_enable.Checked = [Scraps_filtres](index).enable
-            chk_Mode_Filtre.Checked = [Scraps_filtres](index).filtre
-            txt_Filter_Name.Text = [Scraps_filtres](index).Nom
+            chk_Filter_enable.Checked = Scraps_filtres(index).enable
+            chk_Mode_Filtre.Checked = Scraps_filtres(index).filtre
+            txt_Filter_Name.Text = Scraps_filtres(index).Nom
         Else
             chk_Filter_enable.Checked = False
             chk_Mode_Filtre.Checked = True
             ' Reads element 0 even when it is not a real filter. If that element is missing, the
             ' line is skipped and the name keeps its text.
-            txt_Filter_Name.Text = [Scraps_filtres](index).Nom 'non utilisé mais pour garder la compatibilité avec les anciens versions
+            txt_Filter_Name.Text = Scraps_filtres(index).Nom 'non utilisé mais pour garder la compatibilité avec les anciens versions
         End If
 
     End Sub

@@ -5,9 +5,9 @@ Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Mettre à jour le fichier filter.xml
+    ''' Mettre à jour le fichier des effets, ZWPM-Effets.xml
     ''' </summary>
-    Private Sub MAJ_Fichier_Filter()
+    Private Sub MAJ_Fichier_Effets()
 
         Try
             Dim i As Integer
@@ -47,7 +47,7 @@ Partial Public Class Form2
         End Try
     End Sub
     ''' <summary>
-    ''' Mettre à jour le fichier frames.ini
+    ''' Mettre à jour le fichier .ini du cadre
     ''' </summary>
     Private Sub MAJ_Frame_INI(ByVal index As Integer)
 
@@ -75,7 +75,7 @@ Partial Public Class Form2
         End Try
     End Sub
     ''' <summary>
-    ''' Mettre à jour le fichier themes.ini
+    ''' Mettre à jour le fichier .ini du thème
     ''' </summary>
     Private Sub MAJ_Theme_INI(ByVal index As Integer)
         Dim s_Themes_Ini As String
@@ -109,7 +109,7 @@ Partial Public Class Form2
         End Try
     End Sub
     ''' <summary>
-    ''' Mettre à jour le fichier scrapbooking.ini
+    ''' Mettre à jour le fichier .ini du scrapbooking
     ''' </summary>
     Private Sub MAJ_Fichier_Scrap(ByVal index As Integer)
 
@@ -135,7 +135,7 @@ Partial Public Class Form2
         End Try
     End Sub
     ''' <summary>
-    ''' Mettre à jour le fichier scrapbooking_filtres.ini
+    ''' Mettre à jour le fichier .ini du filtre
     ''' </summary>
     Private Sub MAJ_Fichier_Filtre(ByVal index As Integer)
 
@@ -529,12 +529,12 @@ Partial Public Class Form2
 
             index_Cadre = cmbCadre.SelectedIndex
             If index_Cadre > 0 Then
-                Dim s As String
+                Dim nom As String
                 Dim i As Integer
 
                 ' Keep the name before saving, because Chargerframes reloads and sorts Frames,
                 ' so index_Cadre no longer points to the same frame afterwards.
-                s = txt_frame_name.Text
+                nom = txt_frame_name.Text
 
                 'enregistrer le nouveau classement dans le fichier INI
                 MAJ_Frame_INI(index_Cadre)
@@ -543,7 +543,7 @@ Partial Public Class Form2
                 MAJ_cmb_Frame()
                 'took the index of frame which have the same name
                 For i = 1 To NB_Frames
-                    If Frames(i).Nom = s Then index_Cadre = i
+                    If Frames(i).Nom = nom Then index_Cadre = i
                 Next
                 cmbCadre.SelectedIndex = index_Cadre
             End If
@@ -599,12 +599,12 @@ Partial Public Class Form2
 
             Afficher_message(Lang_Form2(6))
             If index_Theme > 0 Then
-                Dim s As String
+                Dim nom As String
                 Dim i As Integer
 
                 ' Keep the name before saving, because ChargerThemes reorders Themes and
                 ' invalidates index_Theme.
-                s = txt_theme_name.Text
+                nom = txt_theme_name.Text
 
                 'enregistrer le nouveau classement dans le fichier INI
                 MAJ_Theme_INI(index_Theme)
@@ -616,7 +616,7 @@ Partial Public Class Form2
 
                 'took the index of theme which have the same name
                 For i = 1 To NB_Themes
-                    If Themes(i).Nom = s Then index_Theme = i
+                    If Themes(i).Nom = nom Then index_Theme = i
                 Next
                 cmbTheme.SelectedIndex = index_Theme
 

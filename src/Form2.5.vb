@@ -90,7 +90,7 @@ Partial Public Class Form2
             Dim i As Integer
             ' The name is read before the reload because reloading can reorder the list; the loop
             ' below finds the same model again by that name.
-            Dim temp As String = txt_Scrapbooking_Name.Text
+            Dim nom As String = txt_Scrapbooking_Name.Text
             MAJ_Fichier_Scrap(index_Scrap)
             ChargerScrap()
             MAJ_cmb_Scrapbooking()
@@ -98,7 +98,7 @@ Partial Public Class Form2
             ' Models are numbered from 1. With duplicate names the last match wins, and with no
             ' match the index stays as read from the combo.
             For i = 1 To NB_Scrap
-                If Scraps(i).Nom = temp Then
+                If Scraps(i).Nom = nom Then
                     index_Scrap = i
                 End If
             Next
@@ -142,14 +142,14 @@ Partial Public Class Form2
             Me.Hide()
             index_Scrap_filtre = cmbFilter.SelectedIndex
             Dim i As Integer
-            Dim temp As String = txt_Filter_Name.Text
+            Dim nom As String = txt_Filter_Name.Text
             MAJ_Fichier_Filtre(index_Scrap_filtre)
             ChargerScrap_filtres()
             MAJ_cmb_Filtre()
 
             ' Same 1-based lookup by name as for scrapbooks; the last duplicate wins.
             For i = 1 To NB_Scrap_filtres
-                If Scraps_filtres(i).Nom = temp Then
+                If Scraps_filtres(i).Nom = nom Then
                     index_Scrap_filtre = i
                 End If
             Next
@@ -184,10 +184,10 @@ Partial Public Class Form2
     ''' <summary>
     ''' Writes the current effect choice to its settings, with a wait cursor shown during the write.
     ''' </summary>
-    Private Sub chk_Filter_enable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Effet_enable.Click
+    Private Sub chk_Effet_enable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Effet_enable.Click
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         index_Effet = cmbEffets.SelectedIndex
-        MAJ_Fichier_Filter()
+        MAJ_Fichier_Effets()
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
