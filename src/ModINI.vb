@@ -14,20 +14,15 @@ Module ModINI
     ''' </summary>
     Public Function lireINI(ByVal fichier As String, ByVal Entete As String, ByVal Variable As String) As String
 
-        Dim resultat As Integer
-        Dim strDefault As String
-
-        strDefault = Nothing
-
         Try
             ' The buffer holds 32768 characters; a longer value comes back cut to fit.
             Dim strRet As New StringBuilder(32768)
-            resultat = GetPrivateProfileString(Entete, Variable, "", strRet, 32768, fichier)
+            GetPrivateProfileString(Entete, Variable, "", strRet, 32768, fichier)
             lireINI = strRet.ToString
 
         Catch
             ' When the call throws, Nothing is returned instead of an empty string.
-            lireINI = strDefault
+            lireINI = Nothing
         End Try
 
     End Function
@@ -35,14 +30,9 @@ Module ModINI
     Public Function lireINI_DEF(ByVal fichier As String, ByVal Entete As String, ByVal Variable As String, ByVal Val_DEF As String) As String
 
 
-        Dim resultat As Integer
-        Dim strDefault As String
-
-        strDefault = Nothing
-
         Try
             Dim strRet As New StringBuilder(32768)
-            resultat = GetPrivateProfileString(Entete, Variable, "", strRet, 32768, fichier)
+            GetPrivateProfileString(Entete, Variable, "", strRet, 32768, fichier)
 
             ' In VB, a string compared with Nothing equals the empty string, so a key that exists
             ' with an empty value counts as missing too and gets the default.
@@ -56,7 +46,7 @@ Module ModINI
             End If
 
         Catch
-            lireINI_DEF = strDefault
+            lireINI_DEF = Nothing
         End Try
 
     End Function
