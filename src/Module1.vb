@@ -31,8 +31,8 @@ Module Module1
 
 #End Region
 
-#Region "TESTS"
-    ' Tableau des commandes (required)
+#Region "File des commandes"
+    ' Tableau des commandes
     Public Structure commande
         ' Nom du programme à exécuter
         Dim prog As String
@@ -1147,7 +1147,7 @@ Module Module1
 
                 Dim Img_TMP As String = repfond_TMP & "Photo-resize.png"
 
-                Dim Masque_W, Masque_H As Integer
+                Dim LargPhoto, HautPhoto As Integer
                 Dim Mode_choisi As Integer
 
                 desktopW = Screen.PrimaryScreen.Bounds.Width
@@ -1161,8 +1161,8 @@ Module Module1
                 End If
 
                 ' Taille originale de la photo
-                Masque_H = FichierSource.Height
-                Masque_W = FichierSource.Width
+                HautPhoto = FichierSource.Height
+                LargPhoto = FichierSource.Width
                 ' Image.FromFile keeps the source file locked until the image is disposed. Only
                 ' the size is needed, so the image is released here, before any ImageMagick step
                 ' reads the same file.
@@ -1171,13 +1171,13 @@ Module Module1
                 ' Fichier en cours de traitement
                 s_image = ipath
                 r_image = System.IO.Path.GetDirectoryName(ipath)
-                IMAGE_Larg = Masque_W
-                IMAGE_Haut = Masque_H
+                IMAGE_Larg = LargPhoto
+                IMAGE_Haut = HautPhoto
 
                 ' A square photo counts as portrait. A portrait photo is always forced to mode 2
                 ' and is accepted only when b_Portrait is set. Otherwise the function returns
                 ' False, so Choisir_Photo moves on to another photo.
-                If Masque_W <= Masque_H Then
+                If LargPhoto <= HautPhoto Then
                     If Choix_Mode = 2 Then
                         SetWallpaper = True
                     Else
