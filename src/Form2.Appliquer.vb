@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Xml
 
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form

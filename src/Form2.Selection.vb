@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Drawing
-Imports System.Drawing.Design
 
 
 Partial Public Class Form2
