@@ -2768,7 +2768,7 @@ Module Module1
     Public Sub Calcul_Nb_Wallpaper(ByVal ipath As String)
         ' The scan uses b_DossierFondSousRep, as the index rebuild does.
         Dim tmp_nb, cpt As Integer
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Dim tmp_fichier As String
         ' Chemin du repertoire de chargement du fond
         ipath = Good_DIR(ipath)
@@ -2779,12 +2779,12 @@ Module Module1
         If System.IO.Directory.Exists(ipath) Then
             ' Si sous repertoire est coché
             If b_DossierFondSousRep Then
-                searchOption1 = System.IO.SearchOption.AllDirectories
+                option_recherche = System.IO.SearchOption.AllDirectories
             Else
-                searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                option_recherche = System.IO.SearchOption.TopDirectoryOnly
             End If
             ' boucle de lecture
-            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
+            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", option_recherche)
                 ' vérifier si le fichier est une image 
                 If Extention_OK(tmp_fichier) = True Then
                     tmp_nb = tmp_nb + 1
@@ -2814,7 +2814,7 @@ Module Module1
     ' Supprimer le fichier config_wallpaper et autres fichiers causant des problèmes 
     Public Sub Calcul_Nb_Wallpaper_DEF(ByVal ipath As String)
         Dim tmp_nb, cpt As Integer
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Dim tmp_fichier As String
         ' Chemin du repertoire de chargement du fond
         ipath = Good_DIR(ipath)
@@ -2826,12 +2826,12 @@ Module Module1
         If System.IO.Directory.Exists(ipath) Then
             ' Si sous repertoire est coché
             If b_DossierPhotoSousRep Then
-                searchOption1 = System.IO.SearchOption.AllDirectories
+                option_recherche = System.IO.SearchOption.AllDirectories
             Else
-                searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                option_recherche = System.IO.SearchOption.TopDirectoryOnly
             End If
             ' boucle de lecture
-            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
+            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", option_recherche)
                 ' vérifier si le fichier est une image 
                 If Extention_OK(tmp_fichier) = True Then
                     tmp_nb = tmp_nb + 1
@@ -2854,7 +2854,7 @@ Module Module1
             Dim xfile As New XMLFile
             Dim tmp_fichier As String
             ' déclaration des variables
-            Dim searchOption1 As System.IO.SearchOption
+            Dim option_recherche As System.IO.SearchOption
             Dim cpt As Integer
 
             ' Chemin du repertoire de chargement du fond
@@ -2866,9 +2866,9 @@ Module Module1
             If System.IO.Directory.Exists(ipath) Then
                 ' Si sous repertoire est coché
                 If b_DossierFondSousRep Then
-                    searchOption1 = System.IO.SearchOption.AllDirectories
+                    option_recherche = System.IO.SearchOption.AllDirectories
                 Else
-                    searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                    option_recherche = System.IO.SearchOption.TopDirectoryOnly
                 End If
                 ' a corriger en fonction du nouveau systeme RND
                 NB_Fonds = 0
@@ -2878,7 +2878,7 @@ Module Module1
                 xfile.CreateElement("xml", "Info", "Chemin des images", 0)
                 xfile.CreateElement("xml", "Chemin", Nothing, 0)
 
-                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
+                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", option_recherche)
                     ' vérifier si le fichier est une image 
                     If Extention_OK(tmp_fichier) = True Then
                         NB_Fonds += 1
@@ -2977,7 +2977,7 @@ Module Module1
     Public Sub Calcul_Nb_Images(ByVal ipath As String)
 
         Dim tmp_nb, cpt As Integer
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Dim tmp_fichier As String
         Dim Add_Rep As Long
         ' Chemin du repertoire de chargement du fond
@@ -2990,12 +2990,12 @@ Module Module1
         If IO.Directory.Exists(ipath) Then
             ' Si sous repertoire est coché
             If b_DossierPhotoSousRep Then
-                searchOption1 = System.IO.SearchOption.AllDirectories
+                option_recherche = System.IO.SearchOption.AllDirectories
             Else
-                searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                option_recherche = System.IO.SearchOption.TopDirectoryOnly
             End If
             ' boucle de lecture
-            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
+            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", option_recherche)
                 ' vérifier si le fichier est une image 
                 If Extention_OK(tmp_fichier) = True Then
                     tmp_nb = tmp_nb + 1
@@ -3035,7 +3035,7 @@ Module Module1
             Dim tmp_fichier As String
             ' déclaration des variables
 
-            Dim searchOption1 As System.IO.SearchOption
+            Dim option_recherche As System.IO.SearchOption
             Dim cpt As Integer
             Dim pcpt As Integer
 
@@ -3049,9 +3049,9 @@ Module Module1
             If System.IO.Directory.Exists(ipath) Then
                 ' Si sous repertoire est coché
                 If b_DossierPhotoSousRep Then
-                    searchOption1 = System.IO.SearchOption.AllDirectories
+                    option_recherche = System.IO.SearchOption.AllDirectories
                 Else
-                    searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                    option_recherche = System.IO.SearchOption.TopDirectoryOnly
                 End If
                 ' Reset du nombre d'images
                 nb_images = 0
@@ -3079,7 +3079,7 @@ Module Module1
                 xfile.CreateAttribute("xml", "fr", "ZapWallPaper", 0)
                 xfile.CreateElement("xml", "Info", "Chemin des images", 0)
                 xfile.CreateElement("xml", "Chemin", Nothing, 0)
-                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", searchOption1)
+                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, "*", option_recherche)
                     ' vérifier si le fichier est une image 
                     If Extention_OK(tmp_fichier) = True Then
                         ' nb_images restarts from 0 and grows during the scan. The DoEvents calls
@@ -3227,15 +3227,15 @@ Module Module1
     Private Sub scan_fichier_Archive(ByVal ipath As String, ByVal ext As String)
         ' Déclaration des variables
         Dim tmp_fichier As String
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
 
         Try
             ' Chemin du repertoire de chargement du fond
             If System.IO.Directory.Exists(ipath) And ext <> Nothing Then
-                searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                option_recherche = System.IO.SearchOption.TopDirectoryOnly
                 ' A three-letter pattern such as "*.jpg" also returns files whose extension only
                 ' starts with .jpg. Extention_OK keeps real image files only.
-                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, searchOption1)
+                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, option_recherche)
                     'verification du type de fichier
                     If Extention_OK(tmp_fichier) = True Then
                         nb_Archive += 1
@@ -3259,17 +3259,17 @@ Module Module1
     Private Sub scan_fichier_fond(ByVal ipath As String, ByVal ext As String)
         ' Déclaration des variables
         Dim tmp_fichier As String
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Dim cpt As Integer
         Try
             ' Chemin du repertoire de chargement du fond
             If System.IO.Directory.Exists(ipath) And ext <> Nothing Then
                 If b_DossierFondSousRep Then
-                    searchOption1 = System.IO.SearchOption.AllDirectories
+                    option_recherche = System.IO.SearchOption.AllDirectories
                 Else
-                    searchOption1 = System.IO.SearchOption.TopDirectoryOnly
+                    option_recherche = System.IO.SearchOption.TopDirectoryOnly
                 End If
-                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, searchOption1)
+                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, option_recherche)
                     'verification du type de fichier
                     If Extention_OK(tmp_fichier) = True Then
                         NB_Fonds += 1
@@ -3453,12 +3453,12 @@ Module Module1
     Private Sub scan_fichier_Frame(ByVal ipath As String, ByVal ext As String, ByVal t As String)
         ' Déclaration des variables
         Dim tmp_ini, tmp_fichier As String
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Try
             ' Chemin du repertoire de chargement du fond
             If System.IO.Directory.Exists(ipath) And ext <> Nothing Then
-                searchOption1 = System.IO.SearchOption.AllDirectories
-                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, searchOption1)
+                option_recherche = System.IO.SearchOption.AllDirectories
+                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, option_recherche)
                     'verification du type de fichier
                     If Extention_OK_FRAME(tmp_fichier) = True Then
                         NB_Frames += 1
@@ -3565,12 +3565,12 @@ Module Module1
     Private Sub scan_fichier_Theme(ByVal ipath As String, ByVal ext As String, ByVal t As String)
         ' Déclaration des variables
         Dim tmp_ini, tmp_fichier As String
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Try
             ' Chemin du repertoire de chargement du fond
             If System.IO.Directory.Exists(ipath) And ext <> Nothing Then
-                searchOption1 = System.IO.SearchOption.AllDirectories
-                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, searchOption1)
+                option_recherche = System.IO.SearchOption.AllDirectories
+                For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, option_recherche)
                     'verification du type de fichier
                     tmp_ini = tmp_fichier
                     ' Every .ini found in a folder that also holds screen.jpg becomes a theme. The
@@ -3731,11 +3731,11 @@ Module Module1
         Dim tmp_ini, tmp_fichier, tmp_Nom_Scrap As String
         ' Format image
         Dim tmp_Larg, tmp_Haut, tmp_Size_Scrap, tmp_taille, tmp_Ratio As String
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
         Dim tmp_cpt() As String
         Try
             ' Chemin du repertoire de chargement du fond
-            searchOption1 = System.IO.SearchOption.AllDirectories
+            option_recherche = System.IO.SearchOption.AllDirectories
 
             ' Refreshed here because .ini files created below take their default size and ratio
             ' from the current screen.
@@ -3748,7 +3748,7 @@ Module Module1
                 Creation_repertoire(ipath)
             End If
 
-            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, searchOption1)
+            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, option_recherche)
                 'verification du type de fichier
                 If Extention_OK_FRAME(tmp_fichier) = True Then
                     NB_Scrap += 1
@@ -3861,12 +3861,12 @@ Module Module1
         ' Déclaration des variables
         Dim tmp_ini, tmp_fichier, tmp_Nom_Scrap As String
 
-        Dim searchOption1 As System.IO.SearchOption
+        Dim option_recherche As System.IO.SearchOption
 
         Try
             ' Chemin du repertoire de chargement du fond
-            searchOption1 = System.IO.SearchOption.AllDirectories
-            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, searchOption1)
+            option_recherche = System.IO.SearchOption.AllDirectories
+            For Each tmp_fichier In System.IO.Directory.GetFiles(ipath, ext, option_recherche)
                 'verification du type de fichier
                 If Extention_OK_FILTRE(tmp_fichier) = True Then
                     NB_Scrap_filtres += 1
